@@ -448,7 +448,7 @@ Partial Public Class DVDMod
     ''' </summary>
     Public Function MatchDVDMeta(ByVal auth As Authentication, ByVal Path As String) As DVDIDMod.gd3DVD.DVDMatching
 
-        Dim GD3 As New GD3DVD
+        Dim GD3 As New gd3DVD.GD3DVD
         Dim gd3auth As New AuthHeader
         gd3auth.Username = auth.Username
         gd3auth.Password = auth.Password
@@ -533,7 +533,7 @@ AbortSub:
     ''' Any service error is swallowed and the function returns Nothing.
     ''' </summary>
     Public Function RetrieveDxIDByGD3ID(ByVal auth As Authentication, ByVal gd3IDin As String) As String
-        Dim GD3 As New GD3DVD
+        Dim GD3 As New gd3DVD.GD3DVD
         Dim gd3auth As New AuthHeader
         gd3auth.Username = auth.Username
         gd3auth.Password = auth.Password
@@ -652,7 +652,7 @@ AbortSub:
     Public Function MatchDVDMeta_VTOC(ByVal auth As Authentication, ByVal Path As String, ByVal VTOC As String) As DVDIDMod.gd3DVD.DVDMatching
 
         ' Only a DVD with a non-empty VTOC is sent; anything else returns an empty DVDMatching.
-        Dim GD3 As New GD3DVD
+        Dim GD3 As New gd3DVD.GD3DVD
         Dim gd3auth As New AuthHeader
         gd3auth.Username = auth.Username
         gd3auth.Password = auth.Password
@@ -693,7 +693,7 @@ AbortSub:
         ' With a CRC64, a DVD is matched by CRC64, TOC and volume label. Without one, it is
         ' matched by GD3 ID with a DVDIDLong fallback. A Blu-ray is matched only by GD3 ID. Any
         ' other folder type returns an empty DVDMatching.
-        Dim GD3 As New GD3DVD
+        Dim GD3 As New gd3DVD.GD3DVD
         Dim gd3auth As New AuthHeader
         gd3auth.Username = auth.Username
         gd3auth.Password = auth.Password
@@ -794,7 +794,7 @@ AbortSub:
         ' With AnyDVD active on a DVD, only a title search on the volume label is made and no IFO
         ' is read. Otherwise the GD3 ID, an optional IFO upload and the DVDIDLong fallback are
         ' used.
-        Dim GD3 As New GD3DVD
+        Dim GD3 As New gd3DVD.GD3DVD
         Dim gd3auth As New AuthHeader
         gd3auth.Username = auth.Username
         gd3auth.Password = auth.Password
@@ -992,7 +992,7 @@ AbortDoc:
     ''' </summary>
     Public Function RetrieveDVDMetaByDVDCode(ByVal auth As Authentication, ByVal DVDCode As Integer) As DVDIDMod.gd3DVD.DVDMeta
 
-        Dim GD3 As New GD3DVD
+        Dim GD3 As New gd3DVD.GD3DVD
         Dim gd3auth As New AuthHeader
         gd3auth.Username = auth.Username
         gd3auth.Password = auth.Password
@@ -1007,7 +1007,7 @@ AbortDoc:
     End Function
     Public Function RetrieveDVDMetaByDVDID(ByVal auth As Authentication, ByVal DVDCode As Integer, ByVal DiscID As Integer) As DVDIDMod.gd3DVD.DVDMeta
 
-        Dim GD3 As New GD3DVD
+        Dim GD3 As New gd3DVD.GD3DVD
         Dim gd3auth As New AuthHeader
         gd3auth.Username = auth.Username
         gd3auth.Password = auth.Password
@@ -1023,7 +1023,7 @@ AbortDoc:
 
     Public Function RetrieveDVDMetaByCRC64(ByVal auth As Authentication, ByVal CRC64ID As String) As DVDIDMod.gd3DVD.DVDMeta
 
-        Dim GD3 As New GD3DVD
+        Dim GD3 As New gd3DVD.GD3DVD
         Dim gd3auth As New AuthHeader
         gd3auth.Username = auth.Username
         gd3auth.Password = auth.Password
@@ -1038,7 +1038,7 @@ AbortDoc:
     End Function
 
     Public Function RetrieveDVDCodeByUPC(ByVal auth As Authentication, ByVal UPC As String) As Integer
-        Dim GD3 As New GD3DVD
+        Dim GD3 As New gd3DVD.GD3DVD
         Dim gd3auth As New AuthHeader
         gd3auth.Username = auth.Username
         gd3auth.Password = auth.Password
@@ -1057,7 +1057,7 @@ AbortDoc:
     ''' VIDEO_TS.IFO and VTS_01_0.IFO, and errors reading the disc propagate.
     ''' </summary>
     Public Function SaveDVD(ByVal auth As Authentication, ByVal Path As String, ByVal DVD As DVDIDMod.gd3DVD.DVDMeta) As Boolean
-        Dim GD3 As New GD3DVD
+        Dim GD3 As New gd3DVD.GD3DVD
         Dim gd3auth As New AuthHeader
         gd3auth.Username = auth.Username
         gd3auth.Password = auth.Password
@@ -1091,7 +1091,7 @@ AbortDoc:
 
 #Region "GD3 Title Search Routine"
     Public Function SearchByTitle(ByVal auth As Authentication, ByVal DVDTitle As String, ByVal RegionCode As Integer) As DVDIDMod.gd3DVD.DVDMatching
-        Dim GD3 As New GD3DVD
+        Dim GD3 As New gd3DVD.GD3DVD
         Dim gd3auth As New AuthHeader
         gd3auth.Username = auth.Username
         gd3auth.Password = auth.Password
@@ -1382,6 +1382,110 @@ AbortDoc:
     End Function
 
 
+    ''' <summary>
+    ''' The inverse of BuildDVDTOCStructureByteArray: reads its bytes in the same order and widths
+    ''' into a new clsDVD through the property setters. Booleans come back from their Int16 -1 or
+    ''' 0, and the IFO, chain, chapter and cell numbers written before each group are skipped.
+    ''' </summary>
+    Private Function ParseTOCBytearray(ByVal TOCbytes As Byte()) As clsDVD
+
+        Dim dvd As New clsDVD
+        ' The bytes start with the 10 ASCII bytes of "DVDTOCINFO".
+        Dim pos As Integer = Len("DVDTOCINFO")
+        Dim jj As Integer
+        Dim ii As Integer
+        Dim kk As Integer
+        Dim j As Integer
+        Dim nameLength As Short
+
+        dvd.Region1 = CBool(ReadInt16(TOCbytes, pos))
+        dvd.Region2 = CBool(ReadInt16(TOCbytes, pos))
+        dvd.Region3 = CBool(ReadInt16(TOCbytes, pos))
+        dvd.Region4 = CBool(ReadInt16(TOCbytes, pos))
+        dvd.Region5 = CBool(ReadInt16(TOCbytes, pos))
+        dvd.Region6 = CBool(ReadInt16(TOCbytes, pos))
+        dvd.Region7 = CBool(ReadInt16(TOCbytes, pos))
+        dvd.Region8 = CBool(ReadInt16(TOCbytes, pos))
+        dvd.NumberOfVolumes = ReadInt16(TOCbytes, pos)
+        dvd.VolumeNumber = ReadInt16(TOCbytes, pos)
+        dvd.SideID = ReadInt16(TOCbytes, pos)
+        dvd.NumberOfTitleSets = ReadInt16(TOCbytes, pos)
+        dvd.NumberIFOread = ReadInt16(TOCbytes, pos)
+
+        For jj = 1 To dvd.NumberIFOread
+            ReadInt16(TOCbytes, pos)
+
+            nameLength = ReadInt16(TOCbytes, pos)
+            dvd.IFO_FileName(jj) = ReadString(TOCbytes, pos, nameLength)
+            dvd.No_Auto_Letterbox(jj) = CBool(ReadInt16(TOCbytes, pos))
+            dvd.No_Auto_pan_scan(jj) = CBool(ReadInt16(TOCbytes, pos))
+            dvd.Aspect_Ratio(jj) = ReadInt16(TOCbytes, pos)
+            dvd.Video_Standard(jj) = ReadInt16(TOCbytes, pos)
+            dvd.Coding_Mode(jj) = ReadInt16(TOCbytes, pos)
+            dvd.Film(jj) = CBool(ReadInt16(TOCbytes, pos))
+            dvd.LetterBoxed(jj) = CBool(ReadInt16(TOCbytes, pos))
+            dvd.Resolution(jj) = ReadInt16(TOCbytes, pos)
+            dvd.bitrate(jj) = ReadInt16(TOCbytes, pos)
+
+            dvd.Number_of_audio_tracks(jj) = ReadInt16(TOCbytes, pos)
+            ' Application_Mode sizes the track array, so it is set first, in ascending order.
+            For kk = 0 To dvd.Number_of_audio_tracks(jj) - 1
+                dvd.Application_Mode(jj, kk) = ReadInt16(TOCbytes, pos)
+                dvd.LanguageType(jj, kk) = ReadInt16(TOCbytes, pos)
+                dvd.MultiChannelExtension(jj, kk) = ReadInt16(TOCbytes, pos)
+                dvd.AudCodingMode(jj, kk) = ReadInt16(TOCbytes, pos)
+                dvd.NumberOfChannels(jj, kk) = ReadInt16(TOCbytes, pos)
+                dvd.SampleRate(jj, kk) = ReadInt16(TOCbytes, pos)
+                dvd.Quantization(jj, kk) = ReadInt16(TOCbytes, pos)
+                dvd.CodeExtention_Caption(jj, kk) = ReadInt16(TOCbytes, pos)
+                ' The two-character language code has no length prefix.
+                dvd.AudLanguageCode(jj, kk) = ReadString(TOCbytes, pos, 2)
+            Next kk
+            dvd.IFO_SubPicNumberOf(jj) = ReadInt16(TOCbytes, pos)
+            For ii = 0 To dvd.IFO_SubPicNumberOf(jj) - 1
+                dvd.SubCodingMode(jj, ii) = ReadInt16(TOCbytes, pos)
+                dvd.SubLanguageCode(jj, ii) = ReadString(TOCbytes, pos, 2)
+                dvd.CodeExtention(jj, ii) = ReadInt16(TOCbytes, pos)
+            Next
+            dvd.NumberProgramChains(jj) = ReadInt16(TOCbytes, pos)
+            For ii = 0 To dvd.NumberProgramChains(jj) - 1
+                ReadInt16(TOCbytes, pos)
+                ' The hours setter sizes the chain array, so the chains are set in ascending order.
+                dvd.PChainPlaybackTimeHours(jj, ii) = ReadInt16(TOCbytes, pos)
+                dvd.PChainPlaybackTimeMinutes(jj, ii) = ReadInt16(TOCbytes, pos)
+                dvd.PChainPlaybackTimeSeconds(jj, ii) = ReadInt16(TOCbytes, pos)
+                dvd.PChainPlaybackTimeframe(jj, ii) = ReadInt16(TOCbytes, pos)
+                dvd.ProgramChain_NumChapters(jj, ii) = ReadInt16(TOCbytes, pos)
+                For kk = 0 To dvd.ProgramChain_NumChapters(jj, ii) - 1
+                    ReadInt16(TOCbytes, pos)
+                    dvd.Interleaved(jj, ii, kk) = ReadInt16(TOCbytes, pos)
+                    ' The cell setters place each cell after the cells of the earlier chapters, so
+                    ' the chapter's cell count is set before its cells.
+                    dvd.NumberofCellsperChapter(jj, ii, kk) = ReadInt16(TOCbytes, pos)
+                    For j = 0 To dvd.NumberofCellsperChapter(jj, ii, kk) - 1
+                        ReadInt16(TOCbytes, pos)
+                        dvd.CellPlaybackTimeHours(jj, ii, kk, j) = ReadInt16(TOCbytes, pos)
+                        dvd.CellPlaybackTimeMinutes(jj, ii, kk, j) = ReadInt16(TOCbytes, pos)
+                        dvd.CellPlaybackTimeSeconds(jj, ii, kk, j) = ReadInt16(TOCbytes, pos)
+                        dvd.CellPlaybackTimeframe(jj, ii, kk, j) = ReadInt16(TOCbytes, pos)
+                        dvd.CellPlaybackTimeframerate(jj, ii, kk, j) = ReadDouble(TOCbytes, pos)
+                        dvd.CellOffsetStart(jj, ii, kk, j) = ReadInt32(TOCbytes, pos)
+                        dvd.CellOffsetEnd(jj, ii, kk, j) = ReadInt32(TOCbytes, pos)
+                    Next
+                    dvd.ChapterPlaybackTimeHours(jj, ii, kk) = ReadInt16(TOCbytes, pos)
+                    dvd.ChapterPlaybackTimeMinutes(jj, ii, kk) = ReadInt16(TOCbytes, pos)
+                    dvd.ChapterPlaybackTimeSeconds(jj, ii, kk) = ReadInt16(TOCbytes, pos)
+                    dvd.ChapterPlaybackTimeframe(jj, ii, kk) = ReadInt16(TOCbytes, pos)
+                    dvd.ChapterOffsetStart(jj, ii, kk) = ReadInt32(TOCbytes, pos)
+                    dvd.ChapterOffsetEnd(jj, ii, kk) = ReadInt32(TOCbytes, pos)
+                Next
+            Next
+        Next jj
+
+        Return dvd
+
+    End Function
+
     'Build the DVDID long structure as one byte array
     Private Function BuildDVDidLongBytes(ByVal dvdlong As DVDIDMod.gd3DVD.DVDIDLong) As Byte()
 
@@ -1608,6 +1712,27 @@ AbortDoc:
         Next
 
         Return b
+    End Function
+
+    ''' <summary>
+    ''' Readers for ParseTOCBytearray: each takes its value at pos in BitConverter's byte order,
+    ''' as the Addbytes helpers wrote it, and moves pos past it.
+    ''' </summary>
+    Private Function ReadInt16(ByVal b() As Byte, ByRef pos As Integer) As Int16
+        ReadInt16 = BitConverter.ToInt16(b, pos)
+        pos += 2
+    End Function
+    Private Function ReadInt32(ByVal b() As Byte, ByRef pos As Integer) As Int32
+        ReadInt32 = BitConverter.ToInt32(b, pos)
+        pos += 4
+    End Function
+    Private Function ReadDouble(ByVal b() As Byte, ByRef pos As Integer) As Double
+        ReadDouble = BitConverter.ToDouble(b, pos)
+        pos += 8
+    End Function
+    Private Function ReadString(ByVal b() As Byte, ByRef pos As Integer, ByVal length As Integer) As String
+        ReadString = System.Text.Encoding.ASCII.GetString(b, pos, length)
+        pos += length
     End Function
 
     ''' <summary>

@@ -370,12 +370,12 @@ Public Class clsDVD
     ''' This is the default property, so obj(n) returns title set n's track count. Index is 1-based,
     ''' and 0 or a value above the parsed count returns 0.
     ''' </summary>
-    Default Public Property IFO_AudioNumberOfTracks(ByVal Index As Byte) As Integer
+    Default Public Property Number_of_audio_tracks(ByVal Index As Byte) As Integer
         Get
-            IFO_AudioNumberOfTracks = 0
+            Number_of_audio_tracks = 0
             If Index <= mTotNumIn_mIFO_VTS_Array And Index > 0 Then
                 Index -= 1
-                IFO_AudioNumberOfTracks = mIFO_VTS_Array(Index).NumAudioStreams_VTS_VOBS
+                Number_of_audio_tracks = mIFO_VTS_Array(Index).NumAudioStreams_VTS_VOBS
             End If
 
         End Get
@@ -2098,7 +2098,7 @@ Public Class clsDVD
         Try
             ' Any failure here, including a missing file, becomes this generic exception. The
             ' original exception is not attached.
-            mIFO_VIDEOTS = ParseVIDEO_TS(Path & "\video_ts.ifo")
+            mIFO_VIDEOTS = ParseVIDEO_TS(Path & "\VIDEO_TS.IFO")
 
         Catch ex As Exception
             Throw New Exception("Unable to access VIDEO_TS.IFO file.")
@@ -2109,7 +2109,7 @@ Public Class clsDVD
         ' in the dir.
         Dim filen As String
         Dim VTSFiles() As String
-        VTSFiles = System.IO.Directory.GetFiles(Path & "\", "vts*.ifo")
+        VTSFiles = System.IO.Directory.GetFiles(Path & "\", "VTS*.IFO")
         ' One slot per file found. Directory.GetFiles does not guarantee sorted order, so the
         ' 1-based index used by the accessors is the file's position in that result, not its VTS
         ' number.

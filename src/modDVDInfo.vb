@@ -153,4 +153,62 @@ Module modDVDInfo
 
     End Function
 
+    ''' <summary>
+    ''' Reads the titles of the disc whose VIDEO_TS.IFO is at path through modIFO and returns its
+    ''' VTOC: the title count, then for each title its chapter count and its chapters' lengths in
+    ''' frames, separated by single spaces. Returns "" when the IFO files cannot be opened.
+    ''' </summary>
+    Public Function LoadIFOData(ByVal path As String) As String
+
+        Dim title As Byte
+        Dim chapter As Short
+        Dim ttinf As TT_SRP
+        Dim ptt As PTT_SRP
+        Dim entryCell As Byte
+        Dim lastCell As Byte
+
+        DeleteDVDInfoStructures()
+        If Not GetDVDLib(path) Then Return ""
+
+        m_DVDInfo.SideCount = 1
+        ReDim m_DVDInfo.SideInfo(0)
+        With m_DVDInfo.SideInfo(0)
+            .SideNumber = 1
+            .TitleCount = LIB_GetTTNCount()
+            ReDim .TitleInfo(.TitleCount - 1)
+            m_DVDInfo.strTOC = CStr(.TitleCount)
+
+            For title = 1 To .TitleCount
+                LIB_GetTitleInfo(title, ttinf)
+                LIB_Load_VTS(ttinf.vtsn)
+                .TitleInfo(title - 1).TitleNumber = title
+                .TitleInfo(title - 1).ChapterCount = ttinf.ptt_ns
+                ReDim .TitleInfo(title - 1).ChapterInfo(ttinf.ptt_ns - 1)
+                m_DVDInfo.strTOC &= " " & ttinf.ptt_ns
+
+                For chapter = 1 To ttinf.ptt_ns
+                    LIB_VTS_GetChapterPGCinfo(ttinf.vts_ttn, chapter, ptt)
+                    LIB_PGCI_LoadTitle_PGC(ptt.pgcn, 0)
+                    With .TitleInfo(title - 1).ChapterInfo(chapter - 1)
+                        .ChapterNumber = chapter
+                        ' A chapter runs from its program's entry cell to the next program's entry
+                        ' cell; the chain's last program runs to the end of its last cell.
+                        entryCell = LIB_PGCI_GetProgEntryCell(ptt.pgn)
+                        If ptt.pgn < LIB_PGCI_GetProgCount() Then
+                            .ChapterTime = LIB_PGCI_GetFrameDiff(entryCell, LIB_PGCI_GetProgEntryCell(ptt.pgn + 1))
+                        Else
+                            lastCell = LIB_PGCI_GetCellCount()
+                            .ChapterTime = LIB_PGCI_GetFrameDiff(entryCell, lastCell) + LIB_PGCI_GetCellFrameCount(lastCell)
+                        End If
+                        m_DVDInfo.strTOC &= " " & .ChapterTime
+                    End With
+                Next chapter
+            Next title
+        End With
+
+        LIB_Unload_VTS()
+        Return m_DVDInfo.strTOC
+
+    End Function
+
 End Module

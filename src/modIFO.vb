@@ -243,6 +243,8 @@ Module modIFO
         Dim pos As Short
 
         m_szFilePath = szFilePath
+        ReDim m_TTSearch(MAX_TTN - 1), m_TTUindex(MAX_VTS_TTN - 1), m_PTTSrch(MAX_PTTN - 1)
+        Pgci = New LIB_PGCIINFO(MAX_CELL)
         ' The text before "VIDEO_TS.IFO" is kept as the folder prefix for the VTS files. A path
         ' without that name returns False and opens nothing.
         pos = InStr(m_szFilePath, "VIDEO_TS.IFO")

@@ -35,10 +35,16 @@ Namespace gd3DVD
         ''' </summary>
         Public Sub New()
             MyBase.New
-            ' The endpoint is set here, but Url stays writable, so a caller may point this proxy
-            ' at another host after construction. The SOAPAction strings and namespaces in the
-            ' attributes do not follow such a change.
-            Me.Url = "https://gdwebservice.getdigitaldata.com/GD3DVD.asmx"
+            ' The endpoint is taken from the calling program's appSettings under this class's full
+            ' name, else the literal below, but Url stays writable, so a caller may point this
+            ' proxy at another host after construction. The SOAPAction strings and namespaces in
+            ' the attributes do not follow such a change.
+            Dim urlSetting As String = System.Configuration.ConfigurationManager.AppSettings("DVDIDMod.gd3DVD.GD3DVD")
+            If (Not (urlSetting) Is Nothing) Then
+                Me.Url = urlSetting
+            Else
+                Me.Url = "https://gdwebservice.getdigitaldata.com/GD3DVD.asmx"
+            End If
         End Sub
         
         ''' <summary>

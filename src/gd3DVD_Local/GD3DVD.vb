@@ -27,10 +27,15 @@ Namespace gd3DVD_Local
         
         Public Sub New()
             MyBase.New
-            ' The constructor points at a local endpoint, so callers must assign Url before
-            ' calling to reach any other server. The namespace and action URIs in the attributes
-            ' only label the messages; they do not change where requests are sent.
-            Me.Url = "http://localhost/getdigitalwebservice/GD3DVD.asmx"
+            ' The constructor points at a local endpoint unless the calling program's appSettings
+            ' name another under this class's full name. The namespace and action URIs in the
+            ' attributes only label the messages; they do not change where requests are sent.
+            Dim urlSetting As String = System.Configuration.ConfigurationManager.AppSettings("DVDIDMod.gd3DVD_Local.GD3DVD")
+            If (Not (urlSetting) Is Nothing) Then
+                Me.Url = urlSetting
+            Else
+                Me.Url = "http://localhost/getdigitalwebservice/GD3DVD.asmx"
+            End If
         End Sub
         
         ''' <summary>

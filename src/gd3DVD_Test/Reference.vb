@@ -15,7 +15,12 @@ Namespace gd3DVD_Test
 
         Public Sub New()
             MyBase.New
-            Me.Url = "http://206.246.179.203/GD3DVD.asmx"
+            Dim urlSetting As String = System.Configuration.ConfigurationManager.AppSettings("DVDIDMod.gd3DVD_Test.GD3DVD")
+            If (Not (urlSetting) Is Nothing) Then
+                Me.Url = urlSetting
+            Else
+                Me.Url = "http://206.246.179.203/GD3DVD.asmx"
+            End If
         End Sub
 
         <System.Web.Services.Protocols.SoapDocumentMethodAttribute("https://gdwebservice.getdigitaldata.com/GD3DVD/InsertDVD", RequestNamespace:="https://gdwebservice.getdigitaldata.com/GD3DVD", ResponseNamespace:="https://gdwebservice.getdigitaldata.com/GD3DVD", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped),  _
