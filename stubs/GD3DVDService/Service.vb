@@ -150,22 +150,30 @@ Public Class Service
                 Dim region As Integer = Arg(Of Integer)(operation, "Region")
                 Return Matching(Discs.FindAll(Function(d) (d.Meta.Title & "").ToUpper().Contains(title) AndAlso InRegion(d.Meta, region)))
             Case "RetrieveDVDMetaByDVDCode"
-                Return MetaOf(Discs.Find(Function(d) d.DVDCode = Arg(Of Integer)(operation, "DVDCode")))
+                Dim code As Integer = Arg(Of Integer)(operation, "DVDCode")
+                Return MetaOf(Discs.Find(Function(d) d.DVDCode = code))
             Case "RetrieveDVDMetaByDiscID"
-                Return MetaOf(Discs.Find(Function(d) d.DVDCode = Arg(Of Integer)(operation, "DVDCode") AndAlso d.Meta.DiscNumber = Arg(Of Integer)(operation, "DiscID")))
+                Dim code As Integer = Arg(Of Integer)(operation, "DVDCode")
+                Dim discID As Integer = Arg(Of Integer)(operation, "DiscID")
+                Return MetaOf(Discs.Find(Function(d) d.DVDCode = code AndAlso d.Meta.DiscNumber = discID))
             Case "RetrieveDVDMetaByCRC64ID"
-                Return MetaOf(Discs.Find(Function(d) d.CRC64 IsNot Nothing AndAlso d.CRC64 = Arg(Of String)(operation, "CRC64ID")))
+                Dim crc64 As String = Arg(Of String)(operation, "CRC64ID")
+                Return MetaOf(Discs.Find(Function(d) d.CRC64 IsNot Nothing AndAlso d.CRC64 = crc64))
             Case "RetrieveDVDCodebyUPC"
-                Dim found As Disc = Discs.Find(Function(d) d.Meta.UPC = Arg(Of String)(operation, "UPC"))
+                Dim upc As String = Arg(Of String)(operation, "UPC")
+                Dim found As Disc = Discs.Find(Function(d) d.Meta.UPC = upc)
                 Return If(found Is Nothing, 0, found.DVDCode)
             Case "RetrieveDxID_GD3ID"
-                Dim found As Disc = Discs.Find(Function(d) d.GD3ID = Arg(Of String)(operation, "GD3id"))
+                Dim gd3id As String = Arg(Of String)(operation, "GD3id")
+                Dim found As Disc = Discs.Find(Function(d) d.GD3ID = gd3id)
                 Return If(found Is Nothing, "", found.DVDCode & "-" & found.Meta.DiscNumber)
             Case "CheckIFOFiles"
-                Dim found As Disc = Discs.Find(Function(d) d.GD3ID = Arg(Of String)(operation, "GD3ID"))
+                Dim gd3id As String = Arg(Of String)(operation, "GD3ID")
+                Dim found As Disc = Discs.Find(Function(d) d.GD3ID = gd3id)
                 Return If(found IsNot Nothing AndAlso found.IFOFiles Is Nothing, 1, 0)
             Case "UpdateIFOFiles"
-                Dim found As Disc = Discs.Find(Function(d) d.GD3ID = Arg(Of String)(operation, "gd3id"))
+                Dim gd3id As String = Arg(Of String)(operation, "gd3id")
+                Dim found As Disc = Discs.Find(Function(d) d.GD3ID = gd3id)
                 If found IsNot Nothing Then found.IFOFiles = Arg(Of String)(operation, "ifofiles")
                 Return found IsNot Nothing
             Case "CheckBDVolume"
