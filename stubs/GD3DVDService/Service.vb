@@ -116,8 +116,8 @@ Public Class Service
             Case "InsertDVD"
                 Dim added As New Disc With {.Meta = Arg(Of DVDMeta)(operation, "dvd"), .IDLong = Arg(Of DVDIDLong)(operation, "DVDidLong"), _
                     .GD3ID = Arg(Of String)(operation, "GD3id"), .TOC = Arg(Of Byte())(operation, "DVDTocStructure")}
-                ' Discs of one UPC share a DVD code; a new UPC takes the next one.
-                Dim sameUPC As Disc = Discs.Find(Function(d) d.Meta.UPC = added.Meta.UPC)
+                ' Discs of one non-empty UPC share a DVD code; any other disc takes the next one.
+                Dim sameUPC As Disc = Discs.Find(Function(d) added.Meta.UPC <> "" AndAlso d.Meta.UPC = added.Meta.UPC)
                 If sameUPC Is Nothing Then
                     LastDVDCode += 1
                     added.DVDCode = LastDVDCode
@@ -161,7 +161,7 @@ Public Class Service
                 Return MetaOf(Discs.Find(Function(d) d.CRC64 IsNot Nothing AndAlso d.CRC64 = crc64))
             Case "RetrieveDVDCodebyUPC"
                 Dim upc As String = Arg(Of String)(operation, "UPC")
-                Dim found As Disc = Discs.Find(Function(d) d.Meta.UPC = upc)
+                Dim found As Disc = Discs.Find(Function(d) upc <> "" AndAlso d.Meta.UPC = upc)
                 Return If(found Is Nothing, 0, found.DVDCode)
             Case "RetrieveDxID_GD3ID"
                 Dim gd3id As String = Arg(Of String)(operation, "GD3id")
