@@ -132,8 +132,11 @@ Partial Public Class DVDMod
             Dim objFIO As Object = New FileInfo(filename)
 
             ReDim dvdf.File(objFIO.length - 1)
-            fsIFO.Read(dvdf.File, 0, objFIO.length)
-            fsIFO.Close()
+            Try
+                fsIFO.Read(dvdf.File, 0, objFIO.length)
+            Finally
+                fsIFO.Close()
+            End Try
             objFIO = Nothing
             fsIFO = Nothing
             c.add(dvdf)
@@ -210,15 +213,21 @@ Partial Public Class DVDMod
         ' contributes its first 65536 bytes plus the zero. These bytes are hashed into the ID, so
         ' changing the cap or size changes every ID.
         ReDim dvdid.VIDEO_TSIFO(Min(objFIO.length, &H10000))
-        fs.Read(dvdid.VIDEO_TSIFO, 0, Min(objFIO.length, &H10000))
-        fs.Close()
+        Try
+            fs.Read(dvdid.VIDEO_TSIFO, 0, Min(objFIO.length, &H10000))
+        Finally
+            fs.Close()
+        End Try
 
         ' Only the first title set's IFO is read, capped the same way.
         fs = New System.IO.FileStream(Path & "\VTS_01_0.IFO", FileMode.Open, FileAccess.Read)
         objFIO = New FileInfo(Path & "\VTS_01_0.IFO")
         ReDim dvdid.VTS010VOB(Min(objFIO.length, &H10000))
-        fs.Read(dvdid.VTS010VOB, 0, Min(objFIO.length, &H10000))
-        fs.Close()
+        Try
+            fs.Read(dvdid.VTS010VOB, 0, Min(objFIO.length, &H10000))
+        Finally
+            fs.Close()
+        End Try
 
 
         ' A volume label is read only for drive-letter roots; UNC and relative paths give an empty
@@ -297,6 +306,7 @@ Partial Public Class DVDMod
         Catch ex As Exception
             fs.Close()
             fs = Nothing
+            Throw
         End Try
 
         ' BitConverter gives "A1-B2-..."; dropping the dashes leaves plain hex.
@@ -443,8 +453,9 @@ Partial Public Class DVDMod
         End Property
     End Class
     ''' <summary>
-    ''' Looks the disc up by its GD3 ID. With no match it retries with the full DVDIDLong bytes.
-    ''' Returns Nothing when the service fails for a reason other than the three known messages.
+    ''' Looks the disc up by its GD3 ID. With no match, a DVD is retried with the full DVDIDLong
+    ''' bytes. Returns Nothing when the service fails for a reason other than the three known
+    ''' messages.
     ''' </summary>
     Public Function MatchDVDMeta(ByVal auth As Authentication, ByVal Path As String) As DVDIDMod.gd3DVD.DVDMatching
 
@@ -489,7 +500,8 @@ Partial Public Class DVDMod
         End Try
 
         Dim bDVDIDLong() As Byte
-        If MatchedDVD.DVDMatches.Length = 0 Then
+        ' Only a DVD has a long ID to fall back on; a Blu-ray's miss is returned as it is.
+        If (MatchedDVD.DVDMatches Is Nothing OrElse MatchedDVD.DVDMatches.Length = 0) And GetDVDType(Path) = 0 Then
             ' failed to find a match, so
 
             ' generate the entire DVDid as a large byte array to pass to gd3
@@ -593,15 +605,18 @@ AbortSub:
                 'register this process with AnyDVD
                 Dim regkeyTrueCopy As RegistryKey
                 regkeyTrueCopy = Registry.LocalMachine.OpenSubKey("SOFTWARE\SlySoft\AnyDVD\ADvdDiscHlpProcesses\", True)
-                ' GetValue returns Nothing for a missing value, which converts to 0, so a missing
-                ' entry is created with value 1.
-                Dim intreg As Integer = regkeyTrueCopy.GetValue(myProcessName & ".exe")
-                If intreg = 0 Then
-                    regkeyTrueCopy.CreateSubKey(myProcessName & ".exe")
-                    regkeyTrueCopy.SetValue(myProcessName & ".exe", 1)
-                    regkeyTrueCopy.Close()
-                Else
-                    regkeyTrueCopy.Close()
+                ' Without the helper-process key there is nothing to register in.
+                If Not regkeyTrueCopy Is Nothing Then
+                    ' GetValue returns Nothing for a missing value, which converts to 0, so a missing
+                    ' entry is created with value 1.
+                    Dim intreg As Integer = regkeyTrueCopy.GetValue(myProcessName & ".exe")
+                    If intreg = 0 Then
+                        regkeyTrueCopy.CreateSubKey(myProcessName & ".exe")
+                        regkeyTrueCopy.SetValue(myProcessName & ".exe", 1)
+                        regkeyTrueCopy.Close()
+                    Else
+                        regkeyTrueCopy.Close()
+                    End If
                 End If
 
 
@@ -620,6 +635,7 @@ AbortSub:
                     Catch ex As Exception
 
                     End Try
+                    regkeyCopyPermit.Close()
 
                     If intstate = 0 Then
                         ' state is off
@@ -760,7 +776,7 @@ AbortSub:
 
 
         ' The long fallback runs only when no CRC64 was given; a CRC64 miss is returned as is.
-        If dviReturn.DVDMatches.Length = 0 And GetDVDType(Path) = 0 And CRC64 = "" Then
+        If (dviReturn.DVDMatches Is Nothing OrElse dviReturn.DVDMatches.Length = 0) And GetDVDType(Path) = 0 And CRC64 = "" Then
             ' failed to find a match, so
 
             ' Get the DVDID long structure 
@@ -776,7 +792,7 @@ AbortSub:
 
 
         ' Each match carries the ID so callers can later save or retrieve by it.
-        If GD3ID <> "" And Not dviReturn Is Nothing Then
+        If GD3ID <> "" AndAlso Not dviReturn Is Nothing AndAlso Not dviReturn.DVDMatches Is Nothing Then
             For Each disk As DVDIDMod.gd3DVD.DVDMatch In dviReturn.DVDMatches
                 disk.GD3ID = GD3ID
             Next

@@ -65,6 +65,8 @@ Public Class ServiceTests
         Assert.Empty(service.MatchDVDID_GD3ID(Client.GetGD3ID(dvd)).DVDMatches)
         Assert.Equal({"Changed Disc"}, Titles(Client.MatchDVDMeta(Auth(), dvd)))
         Assert.Equal({"Changed Disc"}, Titles(Client.MatchDVDMetaNET(Auth(), dvd)))
+        ' A Blu-ray has no long ID, so its miss is returned as it is.
+        Assert.Empty(Client.MatchDVDMeta(Auth(), TestDisc.WriteBluRay(12)).DVDMatches)
     End Sub
 
     <Fact>
@@ -88,6 +90,8 @@ Public Class ServiceTests
         Assert.Equal("CRC Disc", Client.RetrieveDVDMetaByCRC64(Auth(), "00A1B2C3D4E5F607").Title)
         ' Without a CRC64 the GD3 ID is used, and the matches carry it.
         Assert.Equal(Client.GetGD3ID(dvd), Assert.Single(Client.MatchDVDMeta_CRC64(Auth(), dvd, Nothing).DVDMatches).GD3ID)
+        ' A folder that is no disc gets an empty DVDMatching.
+        Assert.Null(Client.MatchDVDMeta_CRC64(Auth(), TestDisc.WriteEmptyFolder(), Nothing).DVDMatches)
     End Sub
 
     <Fact>
