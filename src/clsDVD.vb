@@ -112,6 +112,14 @@ Public Class clsDVD
 
     End Function
 
+    ''' <summary>
+    ''' Grows items so that upper is a valid index. The entries already there are kept, and an
+    ''' array that is long enough is left as it is.
+    ''' </summary>
+    Private Shared Sub GrowTo(Of T)(ByRef items() As T, ByVal upper As Integer)
+        If items Is Nothing OrElse items.Length <= upper Then ReDim Preserve items(upper)
+    End Sub
+
 #End Region
 #Region "Data Exposure"
 
@@ -515,10 +523,8 @@ Public Class clsDVD
         End Get
         Set(ByVal Value As Integer)
             vIndex -= 1
-            ' ReDim Preserve sets the upper bound to exactly aIndex. Writing a lower index after a
-            ' higher one therefore drops the higher entries, so fill the streams in ascending
-            ' order.
-            ReDim Preserve mIFO_VTS_Array(vIndex).AudioAtt_VTS_VOBS(aIndex)
+            ' The stream array grows to hold aIndex; the streams above it are kept.
+            GrowTo(mIFO_VTS_Array(vIndex).AudioAtt_VTS_VOBS, aIndex)
             mIFO_VTS_Array(vIndex).AudioAtt_VTS_VOBS(aIndex).Application_Mode = Value
         End Set
     End Property
@@ -532,7 +538,7 @@ Public Class clsDVD
         End Get
         Set(ByVal Value As Integer)
             vIndex -= 1
-            ReDim Preserve mIFO_VTS_Array(vIndex).AudioAtt_VTS_VOBS(aIndex)
+            GrowTo(mIFO_VTS_Array(vIndex).AudioAtt_VTS_VOBS, aIndex)
             mIFO_VTS_Array(vIndex).AudioAtt_VTS_VOBS(aIndex).LanguageType = Value
         End Set
     End Property
@@ -546,7 +552,7 @@ Public Class clsDVD
         End Get
         Set(ByVal Value As Integer)
             vIndex -= 1
-            ReDim Preserve mIFO_VTS_Array(vIndex).AudioAtt_VTS_VOBS(aIndex)
+            GrowTo(mIFO_VTS_Array(vIndex).AudioAtt_VTS_VOBS, aIndex)
             mIFO_VTS_Array(vIndex).AudioAtt_VTS_VOBS(aIndex).MultiChannelExtension = Value
         End Set
     End Property
@@ -560,7 +566,7 @@ Public Class clsDVD
         End Get
         Set(ByVal Value As Integer)
             vIndex -= 1
-            ReDim Preserve mIFO_VTS_Array(vIndex).AudioAtt_VTS_VOBS(aIndex)
+            GrowTo(mIFO_VTS_Array(vIndex).AudioAtt_VTS_VOBS, aIndex)
             mIFO_VTS_Array(vIndex).AudioAtt_VTS_VOBS(aIndex).CodingMode = Value
         End Set
     End Property
@@ -574,7 +580,7 @@ Public Class clsDVD
         End Get
         Set(ByVal Value As Integer)
             vIndex -= 1
-            ReDim Preserve mIFO_VTS_Array(vIndex).AudioAtt_VTS_VOBS(aIndex)
+            GrowTo(mIFO_VTS_Array(vIndex).AudioAtt_VTS_VOBS, aIndex)
             mIFO_VTS_Array(vIndex).AudioAtt_VTS_VOBS(aIndex).NumberOfChannels = Value
         End Set
     End Property
@@ -588,7 +594,7 @@ Public Class clsDVD
         End Get
         Set(ByVal Value As Integer)
             vIndex -= 1
-            ReDim Preserve mIFO_VTS_Array(vIndex).AudioAtt_VTS_VOBS(aIndex)
+            GrowTo(mIFO_VTS_Array(vIndex).AudioAtt_VTS_VOBS, aIndex)
             mIFO_VTS_Array(vIndex).AudioAtt_VTS_VOBS(aIndex).SampleRate = Value
         End Set
     End Property
@@ -602,7 +608,7 @@ Public Class clsDVD
         End Get
         Set(ByVal Value As Integer)
             vIndex -= 1
-            ReDim Preserve mIFO_VTS_Array(vIndex).AudioAtt_VTS_VOBS(aIndex)
+            GrowTo(mIFO_VTS_Array(vIndex).AudioAtt_VTS_VOBS, aIndex)
             mIFO_VTS_Array(vIndex).AudioAtt_VTS_VOBS(aIndex).Quantization = Value
         End Set
     End Property
@@ -643,8 +649,8 @@ Public Class clsDVD
         End Get
         Set(ByVal Value As Integer)
             vIndex -= 1
-            ' ReDim Preserve sets the upper bound to exactly sIndex, so entries above it are lost.
-            ReDim Preserve mIFO_VTS_Array(vIndex).SubPictureAtt_VTS_VOBS(sIndex)
+            ' The stream array grows to hold sIndex; the streams above it are kept.
+            GrowTo(mIFO_VTS_Array(vIndex).SubPictureAtt_VTS_VOBS, sIndex)
             mIFO_VTS_Array(vIndex).SubPictureAtt_VTS_VOBS(sIndex).CodingMode = Value
         End Set
     End Property
@@ -684,9 +690,9 @@ Public Class clsDVD
         End Get
         Set(ByVal Value As Integer)
             vIndex -= 1
-            ' ReDim Preserve sets the upper bound to exactly pIndex, so entries above it are
-            ' dropped along with their Chapter and cell arrays. Set the chains in ascending order.
-            ReDim Preserve mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex)
+            ' The chain array grows to hold pIndex; the chains above it keep their Chapter and cell
+            ' arrays.
+            GrowTo(mIFO_VTS_Array(vIndex).ProgramChainInformation, pIndex)
             mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).PlayBackTime.hours = Value
         End Set
     End Property
@@ -700,7 +706,7 @@ Public Class clsDVD
         End Get
         Set(ByVal Value As Integer)
             vIndex -= 1
-            ReDim Preserve mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex)
+            GrowTo(mIFO_VTS_Array(vIndex).ProgramChainInformation, pIndex)
             mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).PlayBackTime.minutes = Value
         End Set
     End Property
@@ -714,7 +720,7 @@ Public Class clsDVD
         End Get
         Set(ByVal Value As Integer)
             vIndex -= 1
-            ReDim Preserve mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex)
+            GrowTo(mIFO_VTS_Array(vIndex).ProgramChainInformation, pIndex)
             mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).PlayBackTime.seconds = Value
         End Set
     End Property
@@ -728,7 +734,7 @@ Public Class clsDVD
         End Get
         Set(ByVal Value As Integer)
             vIndex -= 1
-            ReDim Preserve mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex)
+            GrowTo(mIFO_VTS_Array(vIndex).ProgramChainInformation, pIndex)
             mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).PlayBackTime.frame = Value
         End Set
     End Property
@@ -765,9 +771,8 @@ Public Class clsDVD
         End Get
         Set(ByVal Value As Integer)
             vIndex -= 1
-            ' ReDim Preserve sets the upper bound to chIndex. After priv_ProgramChainInfoCellCount
-            ' has sized the array, writing chapter k leaves only entries 0 to k.
-            ReDim Preserve mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(chIndex)
+            ' The chapter array grows to hold chIndex; the chapters after it are kept.
+            GrowTo(mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter, chIndex)
 
             mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(chIndex).NumberofCells = Value
         End Set
@@ -850,7 +855,7 @@ Public Class clsDVD
         End Get
         Set(ByVal Value As Integer)
             vIndex -= 1
-            ReDim Preserve mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(cIndex)
+            GrowTo(mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter, cIndex)
             ' The getter recomputes the length from the cells, so the value stored here is never
             ' read back by it.
             mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(cIndex).ChapterPlayBackTime.hours = Value
@@ -870,7 +875,7 @@ Public Class clsDVD
         End Get
         Set(ByVal Value As Integer)
             vIndex -= 1
-            ReDim Preserve mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(cIndex)
+            GrowTo(mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter, cIndex)
             mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(cIndex).ChapterPlayBackTime.minutes = Value
         End Set
     End Property
@@ -888,7 +893,7 @@ Public Class clsDVD
         End Get
         Set(ByVal Value As Integer)
             vIndex -= 1
-            ReDim Preserve mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(cIndex)
+            GrowTo(mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter, cIndex)
             mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(cIndex).ChapterPlayBackTime.seconds = Value
 
         End Set
@@ -939,7 +944,7 @@ Public Class clsDVD
         End Get
         Set(ByVal Value As Integer)
             vIndex -= 1
-            ReDim Preserve mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(chIndex)
+            GrowTo(mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter, chIndex)
             mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(chIndex).ChapterPlayBackTime.frame = Value
         End Set
     End Property
@@ -1000,9 +1005,9 @@ Public Class clsDVD
             ' Writes both copies, the flat PChainInformation entry and
             ' Chapter(chIndex).Cell(ceIndex), so CalChapterTotalLength gets the same result
             ' whichever one it reads.
-            ReDim Preserve mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).PChainInformation(TotalNumCells)
+            GrowTo(mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).PChainInformation, TotalNumCells)
             mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).PChainInformation(TotalNumCells).CellPlayBackTime.hours = Value
-            ReDim Preserve mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(chIndex).Cell(ceIndex)
+            GrowTo(mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(chIndex).Cell, ceIndex)
             mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(chIndex).Cell(ceIndex).CellPlayBackTime.hours = Value
         End Set
     End Property
@@ -1039,10 +1044,10 @@ Public Class clsDVD
                     TotalNumCells += ceIndex
                 End If
             Next
-            ReDim Preserve mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).PChainInformation(TotalNumCells)
+            GrowTo(mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).PChainInformation, TotalNumCells)
             mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).PChainInformation(TotalNumCells).CellPlayBackTime.minutes = Value
 
-            ReDim Preserve mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(chIndex).Cell(ceIndex)
+            GrowTo(mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(chIndex).Cell, ceIndex)
             mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(chIndex).Cell(ceIndex).CellPlayBackTime.minutes = Value
         End Set
     End Property
@@ -1081,10 +1086,10 @@ Public Class clsDVD
                 End If
             Next
 
-            ReDim Preserve mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).PChainInformation(TotalNumCells)
+            GrowTo(mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).PChainInformation, TotalNumCells)
             mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).PChainInformation(TotalNumCells).CellPlayBackTime.seconds = Value
 
-            ReDim Preserve mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(chIndex).Cell(ceIndex)
+            GrowTo(mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(chIndex).Cell, ceIndex)
             mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(chIndex).Cell(ceIndex).CellPlayBackTime.seconds = Value
         End Set
     End Property
@@ -1150,9 +1155,9 @@ Public Class clsDVD
                 End If
             Next
 
-            ReDim Preserve mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).PChainInformation(TotalNumCells)
+            GrowTo(mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).PChainInformation, TotalNumCells)
             mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).PChainInformation(TotalNumCells).CellPlayBackTime.frame = Value
-            ReDim Preserve mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(chIndex).Cell(ceIndex)
+            GrowTo(mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(chIndex).Cell, ceIndex)
             mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(chIndex).Cell(ceIndex).CellPlayBackTime.frame = Value
         End Set
     End Property
@@ -1193,9 +1198,9 @@ Public Class clsDVD
                 End If
             Next
 
-            ReDim Preserve mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).PChainInformation(TotalNumCells)
+            GrowTo(mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).PChainInformation, TotalNumCells)
             mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).PChainInformation(TotalNumCells).CellPlayBackTime.framerate = Value
-            ReDim Preserve mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(chIndex).Cell(ceIndex)
+            GrowTo(mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(chIndex).Cell, ceIndex)
             mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(chIndex).Cell(ceIndex).CellPlayBackTime.framerate = Value
         End Set
     End Property
@@ -1248,7 +1253,7 @@ Public Class clsDVD
             ProgramChain_NumChapters = 0
             If IFO_Index <= mTotNumIn_mIFO_VTS_Array And IFO_Index > 0 Then
                 IFO_Index -= 1
-                If ProChain_Index <= mIFO_VTS_Array(IFO_Index).NumberOfProgramChains Then
+                If ProChain_Index < mIFO_VTS_Array(IFO_Index).NumberOfProgramChains Then
                     ' ProChain_Index is used 0-based.
                     Return mIFO_VTS_Array(IFO_Index).ProgramChainInformation(ProChain_Index).NumberOfPrograms
                 End If
@@ -1305,9 +1310,9 @@ Public Class clsDVD
                 End If
             Next
 
-            ReDim Preserve mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).PChainInformation(TotalNumCells)
+            GrowTo(mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).PChainInformation, TotalNumCells)
             mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).PChainInformation(TotalNumCells).LBAStart = Value
-            ReDim Preserve mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(chIndex).Cell(ceIndex)
+            GrowTo(mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(chIndex).Cell, ceIndex)
             mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(chIndex).Cell(ceIndex).LBAStart = Value
         End Set
     End Property
@@ -1344,10 +1349,10 @@ Public Class clsDVD
                     TotalNumCells += ceIndex
                 End If
             Next
-            ReDim Preserve mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).PChainInformation(TotalNumCells)
+            GrowTo(mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).PChainInformation, TotalNumCells)
             mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).PChainInformation(TotalNumCells).LBAEnd = Value
 
-            ReDim Preserve mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(chIndex).Cell(ceIndex)
+            GrowTo(mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(chIndex).Cell, ceIndex)
             mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(chIndex).Cell(ceIndex).LBAEnd = Value
         End Set
     End Property
@@ -1362,7 +1367,7 @@ Public Class clsDVD
         Set(ByVal Value As Integer)
             ' Adds to the Chapter array.
             vIndex -= 1
-            ReDim Preserve mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(cIndex)
+            GrowTo(mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter, cIndex)
             ' Stored on the chapter only. The getter derives the offset from the cells and does
             ' not read this value.
             mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(cIndex).LBAStart = Value
@@ -1380,7 +1385,7 @@ Public Class clsDVD
         Set(ByVal Value As Integer)
             ' Adds to the Chapter Array.
             vIndex -= 1
-            ReDim Preserve mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(cIndex)
+            GrowTo(mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter, cIndex)
             mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(cIndex).LBAEnd = Value
         End Set
     End Property
@@ -1414,7 +1419,7 @@ Public Class clsDVD
     ''' <summary>
     ''' The entry needs at least 8 bytes. Byte 0 holds coding mode in bits 7-5, the multichannel
     ''' flag in bit 4, language type in bits 3-2 and application mode in bits 1-0. Byte 1 holds
-    ''' quantization in bits 7-5, sample rate in bits 4-3 and channels - 1 in bits 2-0. Bytes 2-3
+    ''' quantization in bits 7-6, sample rate in bits 5-4 and channels - 1 in bits 2-0. Bytes 2-3
     ''' are the language code.
     ''' </summary>
     Private Function priv_AudioAtt_VTSM_VTS(ByVal AudioInfo() As Byte) As AudioAtt_VTSM_VTS_Type
@@ -1479,24 +1484,21 @@ Public Class clsDVD
         tmp_HighNibbleToBYte = 0
 
 
-        If (tmpAudioInfo(1) And 8) = 8 Then
+        If (tmpAudioInfo(1) And 16) = 16 Then
             tmp_HighNibbleToBYte = 1
         End If
-        If (tmpAudioInfo(1) And 16) = 16 Then
+        If (tmpAudioInfo(1) And 32) = 32 Then
             tmp_HighNibbleToBYte = tmp_HighNibbleToBYte + 2
         End If
         priv_AudioAtt_VTSM_VTS.SampleRate = tmp_HighNibbleToBYte
         tmp_HighNibbleToBYte = 0
 
 
-        If (tmpAudioInfo(1) And 32) = 32 Then
+        If (tmpAudioInfo(1) And 64) = 64 Then
             tmp_HighNibbleToBYte = 1
         End If
-        If (tmpAudioInfo(1) And 64) = 64 Then
-            tmp_HighNibbleToBYte = tmp_HighNibbleToBYte + 2
-        End If
         If (tmpAudioInfo(1) And 128) = 128 Then
-            tmp_HighNibbleToBYte = tmp_HighNibbleToBYte + 4
+            tmp_HighNibbleToBYte = tmp_HighNibbleToBYte + 2
         End If
         priv_AudioAtt_VTSM_VTS.Quantization = tmp_HighNibbleToBYte
 
@@ -1535,9 +1537,9 @@ Public Class clsDVD
         ' 1. A CellNumber of 0 would step back 24 bytes.
         tmpCellInfo_Index = tmpCellInfo_Index + (ifo_CellInfoSize * (CellNumber - 1))
 
-        ' The result goes into a Boolean, so any nonzero value from bit 3 of the entry's first
+        ' The result goes into a Boolean, so any nonzero value from bit 2 of the entry's first
         ' byte becomes True.
-        priv_PChainInformation.Interleaved = (CInt(IFO_FileBuffer(tmpCellInfo_Index - 1) And &H8))
+        priv_PChainInformation.Interleaved = (CInt(IFO_FileBuffer(tmpCellInfo_Index - 1) And &H4))
 
         ' The time bytes are binary coded decimal, and Hex prints their digits directly: &H12
         ' gives "12", which becomes 12. A nibble from A to F gives letters, and the conversion
@@ -1811,7 +1813,7 @@ Public Class clsDVD
         For counta = 0 To (tmp_VTS_Arrary.NumOfAudioStreamsIn_VTSM_VOBS - 1)
             ReDim mIFO_AudioBuffer(7)
             For count = 0 To 7
-                mIFO_AudioBuffer(count) = mIFO_FileBuffer(&H204 + (counta * 8) + count)
+                mIFO_AudioBuffer(count) = mIFO_FileBuffer(&H104 + (counta * 8) + count)
             Next
             tmp_VTS_Arrary.AudioAtt_VTSM_VOBS(counta) = priv_AudioAtt_VTSM_VTS(mIFO_AudioBuffer)
         Next
@@ -1820,7 +1822,7 @@ Public Class clsDVD
         tmp_VTS_Arrary.NumSubPictureStreams_VTSM_VOBS = ConverttoLSBReturnInt(mIFO_FileBuffer, &H154, 2)
         ReDim mIFO_SubPictureBuffer(5)
         For count = 0 To 5
-            mIFO_SubPictureBuffer(count) = mIFO_FileBuffer(&H104 + count)
+            mIFO_SubPictureBuffer(count) = mIFO_FileBuffer(&H156 + count)
         Next
 
         tmp_VTS_Arrary.SubPictureAtt_VTSM_VOBS = priv_SubPictureAtt_VTSM_VTS(mIFO_SubPictureBuffer)

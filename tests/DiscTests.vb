@@ -54,7 +54,14 @@ Public Class DiscTests
 
     <Fact>
     Public Sub RetrieveDVDInfo_ReadsBackTheRegionsTitleSetsAndStreams()
-        Dim info As DVDInfo = Reader.RetrieveDVDInfo(TestDisc.WriteDvd(1))
+        Dim dvd As String = TestDisc.WriteDvd(1)
+        ' The first track of title set 1 becomes 96 kHz (bits 5-4 of its second byte) and 20-bit
+        ' (bits 7-6).
+        Dim vts As String = Path.Combine(dvd, "VIDEO_TS", "VTS_01_0.IFO")
+        Dim bytes() As Byte = File.ReadAllBytes(vts)
+        bytes(&H205) = bytes(&H205) Or &H50
+        File.WriteAllBytes(vts, bytes)
+        Dim info As DVDInfo = Reader.RetrieveDVDInfo(dvd)
 
         ' Region mask &HFE leaves only region 1 allowed.
         Assert.True(info.Region1)
@@ -70,6 +77,8 @@ Public Class DiscTests
         Assert.Equal({"en", "fr"}, first.AudioTracks.Select(Function(a) a.LanguageCode))
         Assert.Equal({6, 2}, first.AudioTracks.Select(Function(a) a.NumberOfChannels))
         Assert.Equal({0, 6}, first.AudioTracks.Select(Function(a) a.CodingMode))
+        Assert.Equal({1, 0}, first.AudioTracks.Select(Function(a) a.SampleRate))
+        Assert.Equal({1, 0}, first.AudioTracks.Select(Function(a) a.Quantization))
         Assert.Equal({"en"}, first.Subtitles.Select(Function(s) s.LanguageCode))
         Assert.Equal(0, second.Aspect_Ratio)
         Assert.Equal("de", second.AudioTracks(0).LanguageCode)
@@ -96,6 +105,23 @@ Public Class DiscTests
         Assert.Equal("2 3 15030 32262 7500 2 3000 4885", Reader.GetVTOC(TestDisc.WriteDvd(1)))
         Assert.Equal("2 3 15055 32262 7500 2 3000 4885", Reader.GetVTOC(TestDisc.WriteDvd(2)))
         Assert.Equal("", Reader.GetVTOC(TestDisc.WriteEmptyFolder()))
+    End Sub
+
+    <Fact>
+    Public Sub ClsDVD_SettingAnEarlyEntryKeepsTheEntriesParsedAfterIt()
+        Dim dvd As New clsDVD
+        dvd.OpenFile(Path.Combine(TestDisc.WriteDvd(1), "VIDEO_TS"))
+        ' Title set 1 (two tracks; chapters of 1, 2 and 1 cells, the last 5 minutes long).
+        Dim v As Byte = If(dvd.Number_of_audio_tracks(1) = 2, 1, 2)
+
+        dvd.Application_Mode(v, 0) = 0
+        Assert.Equal("fr", dvd.AudLanguageCode(v, 1))
+        dvd.ChapterOffsetStart(v, 0, 0) = 0
+        Assert.Equal(1, dvd.NumberofCellsperChapter(v, 0, 2))
+        dvd.NumberofCellsperChapter(v, 0, 1) = 2
+        Assert.Equal(1, dvd.NumberofCellsperChapter(v, 0, 2))
+        dvd.CellPlaybackTimeHours(v, 0, 0, 0) = 0
+        Assert.Equal(5, dvd.CellPlaybackTimeMinutes(v, 0, 2, 0))
     End Sub
 
     <Fact>
