@@ -519,9 +519,9 @@ Module modIFO
     End Function
     'This routine will give programcount and cellcount values for a title.
     Public Function LIB_VTS_GetChapterPGCinfo(ByRef vts_ttn As Byte, ByRef chapter As Short, ByRef ptt As PTT_SRP) As Boolean
-        If LIB_Check_VTS_TTN(vts_ttn) And chapter <= m_ptt_srp_count Then
-            ' The entry is the title's first PTT index plus chapter - 1. The chapter bound here is
-            ' the total entry count for the whole VTS, not the count for this title.
+        If LIB_Check_VTS_TTN(vts_ttn) AndAlso chapter > 0 AndAlso m_TTUindex(vts_ttn - 1) + chapter <= If(vts_ttn < m_TitleCount, m_TTUindex(vts_ttn), m_ptt_srp_count) Then
+            ' The entry is the title's first PTT index plus chapter - 1. A title's chapters end
+            ' where the next title's begin, and the last title's at the end of the table.
             ptt = m_PTTSrch(m_TTUindex(vts_ttn - 1) + chapter - 1)
             LIB_VTS_GetChapterPGCinfo = True
         End If
@@ -677,12 +677,12 @@ Module modIFO
                         pgcn = i + 1
 
                         ' A match needs the low seven bits to equal the searched title and the
-                        ' high bit to be set. A match with the high bit clear clears pgci_sa and
-                        ' keeps scanning.
+                        ' high bit to be set. Any other entry clears pgci_sa and the scan goes
+                        ' on, so a search that matches no entry loads no chain.
                         If search_vts_ttn = Nothing Or menu_id = search_vts_ttn Then
                             If search_vts_ttn = Nothing OrElse vts_ttn <> 0 Then Exit For
-                            pgci_sa = 0
                         End If
+                        pgci_sa = 0
 
                     End With
                 Next
