@@ -19,7 +19,7 @@ Namespace gd3DVD_Test
             If (Not (urlSetting) Is Nothing) Then
                 Me.Url = urlSetting
             Else
-                Me.Url = "http://206.246.179.203/GD3DVD.asmx"
+                Me.Url = "https://206.246.179.203/GD3DVD.asmx"
             End If
         End Sub
 
