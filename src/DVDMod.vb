@@ -43,19 +43,16 @@ Partial Public Class DVDMod
         'CLIPINF files
         Dim cf As New dvdid.BDFiles.BDFileCollection
 
-        Dim m As String
         For Each filename As String In strClipinfFiles
             Dim bdf As New dvdid.BDFiles.BDFile
             bdf.FileName = System.IO.Path.GetFileName(filename)
             Dim objFI As New FileInfo(filename)
             bdf.FileSize = CInt(objFI.Length)
             Dim fsIFO As New System.IO.FileStream(filename, FileMode.Open, FileAccess.Read)
-            Dim objFIO As Object = New FileInfo(filename)
 
-            ReDim bdf.File(objFIO.length - 1)
-            fsIFO.Read(bdf.File, 0, objFIO.length)
+            ReDim bdf.File(objFI.Length - 1)
+            fsIFO.Read(bdf.File, 0, objFI.Length)
             fsIFO.Close()
-            objFIO = Nothing
             fsIFO = Nothing
             cf.add(bdf)
         Next
@@ -70,19 +67,16 @@ Partial Public Class DVDMod
             Dim objFI As New FileInfo(filename)
             bdf.FileSize = CInt(objFI.Length)
             Dim fsIFO As New System.IO.FileStream(filename, FileMode.Open, FileAccess.Read)
-            Dim objFIO As Object = New FileInfo(filename)
 
-            ReDim bdf.File(objFIO.length - 1)
-            fsIFO.Read(bdf.File, 0, objFIO.length)
+            ReDim bdf.File(objFI.Length - 1)
+            fsIFO.Read(bdf.File, 0, objFI.Length)
             fsIFO.Close()
-            objFIO = Nothing
             fsIFO = Nothing
             cp.add(bdf)
         Next
 
         oBD.PLAYLISTfiles = cp
 
-        m = Nothing
         ' serialize the object
         Dim ms As New System.IO.MemoryStream()
 
@@ -95,8 +89,6 @@ Partial Public Class DVDMod
         Dim ascii As New System.Text.ASCIIEncoding()
 
         Dim strDVDID As String = ascii.GetString(bytes)
-
-        Dim strOutDVDID As String = ""
 
         ' return the string
         Return strDVDID
@@ -122,28 +114,24 @@ Partial Public Class DVDMod
 
         Dim c As New dvdid.IFOFilesClass.IFOFileCollection
 
-        Dim m As String
         For Each filename As String In strIFOs
             Dim dvdf As New dvdid.IFOFilesClass.IFOFile
             dvdf.FileName = System.IO.Path.GetFileName(filename)
             Dim objFI As New FileInfo(filename)
             dvdf.FileSize = CInt(objFI.Length)
             Dim fsIFO As New System.IO.FileStream(filename, FileMode.Open, FileAccess.Read)
-            Dim objFIO As Object = New FileInfo(filename)
 
-            ReDim dvdf.File(objFIO.length - 1)
+            ReDim dvdf.File(objFI.Length - 1)
             Try
-                fsIFO.Read(dvdf.File, 0, objFIO.length)
+                fsIFO.Read(dvdf.File, 0, objFI.Length)
             Finally
                 fsIFO.Close()
             End Try
-            objFIO = Nothing
             fsIFO = Nothing
             c.add(dvdf)
         Next
 
         oIFO.IFOfiles = c
-        m = Nothing
 
         ' serialize the object
         Dim ms As New System.IO.MemoryStream()
@@ -156,11 +144,6 @@ Partial Public Class DVDMod
         Dim ascii As New System.Text.ASCIIEncoding()
 
         Dim strDVDID As String = ascii.GetString(bytes)
-
-        Dim strOutDVDID As String
-
-
-        strOutDVDID = ""
 
         ' return the string
         Return strDVDID
@@ -191,7 +174,6 @@ Partial Public Class DVDMod
         dvdid.DVDFiles = New DVDFile(Files.Length - 1) {}
 
 
-        Dim oDVDFiles As New DVDIDMod.DVDID.DVDIDLong.DVDFileCollection
         Dim fs As System.IO.FileStream
         indent = 0
         For Each sPath As String In Files
@@ -206,7 +188,7 @@ Partial Public Class DVDMod
         Next
 
         fs = New System.IO.FileStream(Path & "\VIDEO_TS.IFO", FileMode.Open, FileAccess.Read)
-        Dim objFIO As Object = New FileInfo(Path & "\VIDEO_TS.IFO")
+        Dim objFIO As New FileInfo(Path & "\VIDEO_TS.IFO")
 
         ' ReDim takes an upper bound, so the array is one byte longer than the amount read and
         ' ends in a zero. A 12288-byte IFO gives a 12289-byte array. A file over 65536 bytes
@@ -893,7 +875,6 @@ AbortSub:
                             End If
                         End If
                     Catch ex As Exception
-                        Dim n As Integer = 0
                     End Try
 
                 ElseIf GetDVDType(Path) = 1 Then
@@ -937,8 +918,7 @@ AbortSub:
             ' run.
             If dviReturn.DVDMatches Is Nothing Then
                 Try
-                    Dim m() As DVDIDMod.gd3DVD.DVDMatch = New DVDIDMod.gd3DVD.DVDMatch() {}
-                    dviReturn.DVDMatches = m
+                    dviReturn.DVDMatches = New DVDIDMod.gd3DVD.DVDMatch() {}
                 Catch ex As Exception
                     ' do nothing
                 End Try
@@ -1158,8 +1138,7 @@ AbortDoc:
             Try
 
 
-                Dim sVType As String = modDVDInfo.LoadIFOData(System.IO.Path.Combine(strPath, "VIDEO_TS.IFO"))
-                strOutput = sVType
+                strOutput = modDVDInfo.LoadIFOData(System.IO.Path.Combine(strPath, "VIDEO_TS.IFO"))
             Catch
 
             End Try
@@ -1200,10 +1179,8 @@ AbortDoc:
 
         Dim TOCStructure As Byte() = {0}
         Dim st As String
-        Dim i As Integer
         Dim ii As Integer
         Dim jj As Integer
-        Dim fErr As Integer
         Dim kk As Integer
         Dim j As Integer
 
@@ -1248,16 +1225,16 @@ AbortDoc:
                 ' Per track: eight Int16 fields, then the language code string with no length
                 ' prefix.
                 For kk = 0 To dvd.Number_of_audio_tracks(jj) - 1
-                    TOCStructure = AddbytesInt16(TOCStructure, CShort(dvd.Application_Mode(CByte(jj), kk)))
-                    TOCStructure = AddbytesInt16(TOCStructure, CShort(dvd.LanguageType(jj, CByte(kk))))
-                    TOCStructure = AddbytesInt16(TOCStructure, CShort(dvd.MultiChannelExtension(jj, CByte(kk))))
-                    TOCStructure = AddbytesInt16(TOCStructure, CShort(dvd.AudCodingMode(jj, CByte(kk))))
-                    TOCStructure = AddbytesInt16(TOCStructure, CShort(dvd.NumberOfChannels(jj, CByte(kk))))
-                    TOCStructure = AddbytesInt16(TOCStructure, CShort(dvd.SampleRate(jj, CByte(kk))))
-                    TOCStructure = AddbytesInt16(TOCStructure, CShort(dvd.Quantization(jj, CByte(kk))))
-                    TOCStructure = AddbytesInt16(TOCStructure, CShort(dvd.CodeExtention_Caption(jj, CByte(kk))))
+                    TOCStructure = AddbytesInt16(TOCStructure, CShort(dvd.Application_Mode(jj, kk)))
+                    TOCStructure = AddbytesInt16(TOCStructure, CShort(dvd.LanguageType(jj, kk)))
+                    TOCStructure = AddbytesInt16(TOCStructure, CShort(dvd.MultiChannelExtension(jj, kk)))
+                    TOCStructure = AddbytesInt16(TOCStructure, CShort(dvd.AudCodingMode(jj, kk)))
+                    TOCStructure = AddbytesInt16(TOCStructure, CShort(dvd.NumberOfChannels(jj, kk)))
+                    TOCStructure = AddbytesInt16(TOCStructure, CShort(dvd.SampleRate(jj, kk)))
+                    TOCStructure = AddbytesInt16(TOCStructure, CShort(dvd.Quantization(jj, kk)))
+                    TOCStructure = AddbytesInt16(TOCStructure, CShort(dvd.CodeExtention_Caption(jj, kk)))
                     'audLanguageCode
-                    TOCStructure = AddbytesString(TOCStructure, dvd.AudLanguageCode(jj, CByte(kk)))
+                    TOCStructure = AddbytesString(TOCStructure, dvd.AudLanguageCode(jj, kk))
                 Next kk
                 TOCStructure = AddbytesInt16(TOCStructure, dvd.IFO_SubPicNumberOf(jj))
                 ' The subtitle language code is likewise written with no length prefix.
@@ -1296,7 +1273,6 @@ AbortDoc:
                                 TOCStructure = AddbytesInt32(TOCStructure, dvd.CellOffsetStart(jj, ii, kk, j))
                                 TOCStructure = AddbytesInt32(TOCStructure, dvd.CellOffsetEnd(jj, ii, kk, j))
                             Catch ex As Exception
-                                fErr = 0
                             End Try
                         Next
                         TOCStructure = AddbytesInt16(TOCStructure, dvd.ChapterPlaybackTimeHours(jj, ii, kk))
@@ -1306,14 +1282,11 @@ AbortDoc:
                         TOCStructure = AddbytesInt32(TOCStructure, dvd.ChapterOffsetStart(jj, ii, kk))
                         TOCStructure = AddbytesInt32(TOCStructure, dvd.ChapterOffsetEnd(jj, ii, kk))
                     Next
-                    fErr = 0
                 Next
-                fErr = 0
             Next jj
         Catch ex As Exception
             ' An error anywhere else stops the walk and the bytes built so far are returned, so
             ' the TOC can end early with no marker.
-            fErr = 0
         End Try
 
         Return TOCStructure
@@ -1350,20 +1323,19 @@ AbortDoc:
 
             Dim atracks As New AudioTrackCollection()
 
-            For y As Integer = 0 To ParseDVD.Number_of_audio_tracks(CByte(i + 1)) - 1
-                Dim audAppMode As String = ParseDVD.Application_Mode(CByte(i + 1), CByte(y))
-                Dim audLangType As String = ParseDVD.LanguageType(CByte(i + 1), CByte(y))
-                Dim audMultiChanExt As Integer = ParseDVD.MultiChannelExtension(CByte(i + 1), CByte(y))
-                Dim audCodingMode As Integer = Int(ParseDVD.AudCodingMode(CByte(i + 1), CByte(y)))
-                Dim audNumberOfChannels As Integer = Int(ParseDVD.NumberOfChannels(CByte(i + 1), CByte(y)))
-                Dim audSampleRate As String = ParseDVD.SampleRate(CByte(i + 1), CByte(y))
-                Dim audQuantization As Integer = ParseDVD.Quantization(CByte(i + 1), CByte(y))
-                Dim audCodeExtentionCaption As Integer = ParseDVD.CodeExtention_Caption(CByte(i + 1), CByte(y))
-                Dim audLanguageCode As String = ParseDVD.AudLanguageCode(CByte(i + 1), CByte(y))
+            For y As Integer = 0 To ParseDVD.Number_of_audio_tracks(i + 1) - 1
+                Dim audAppMode As String = ParseDVD.Application_Mode(i + 1, y)
+                Dim audLangType As String = ParseDVD.LanguageType(i + 1, y)
+                Dim audMultiChanExt As Integer = ParseDVD.MultiChannelExtension(i + 1, y)
+                Dim audCodingMode As Integer = ParseDVD.AudCodingMode(i + 1, y)
+                Dim audNumberOfChannels As Integer = ParseDVD.NumberOfChannels(i + 1, y)
+                Dim audSampleRate As Integer = ParseDVD.SampleRate(i + 1, y)
+                Dim audQuantization As Integer = ParseDVD.Quantization(i + 1, y)
+                Dim audCodeExtentionCaption As Integer = ParseDVD.CodeExtention_Caption(i + 1, y)
+                Dim audLanguageCode As String = ParseDVD.AudLanguageCode(i + 1, y)
 
-                ' CInt throws if the sample rate string is not numeric.
                 atracks.Add(New AudioTrack(audAppMode, audLangType, audMultiChanExt, _
-                    audCodingMode, audNumberOfChannels, CInt(audSampleRate), _
+                    audCodingMode, audNumberOfChannels, audSampleRate, _
                     audQuantization, audCodeExtentionCaption, audLanguageCode))
             Next y
 
@@ -1371,22 +1343,22 @@ AbortDoc:
 
 
             Dim m As Integer
-            For m = 0 To ParseDVD.IFO_SubPicNumberOf(CByte(i + 1)) - 1
-                Dim sbLangCode As String = ParseDVD.SubLanguageCode(CByte(i + 1), CByte(m))
-                Dim sbCodingMode As Integer = ParseDVD.SubCodingMode(CByte(i + 1), CByte(m))
-                Dim sbCodeExt As Integer = ParseDVD.CodeExtention(CByte(i + 1), CByte(m))
+            For m = 0 To ParseDVD.IFO_SubPicNumberOf(i + 1) - 1
+                Dim sbLangCode As String = ParseDVD.SubLanguageCode(i + 1, m)
+                Dim sbCodingMode As Integer = ParseDVD.SubCodingMode(i + 1, m)
+                Dim sbCodeExt As Integer = ParseDVD.CodeExtention(i + 1, m)
 
                 subs.Add(New Subtitle(sbLangCode, sbCodingMode, sbCodeExt))
             Next m
 
-            ifos(i).Aspect_Ratio = ParseDVD.Aspect_Ratio(CByte(i + 1))
-            ifos(i).Auto_Letterbox = ParseDVD.No_Auto_Letterbox(CByte(i + 1))
-            ifos(i).Auto_pan_scan = ParseDVD.No_Auto_pan_scan(CByte(i + 1))
-            ifos(i).Coding_Mode = ParseDVD.Coding_Mode(CByte(i + 1))
-            ifos(i).Film = ParseDVD.Film(CByte(i + 1))
-            ifos(i).LetterBoxed = ParseDVD.LetterBoxed(CByte(i + 1))
-            ifos(i).Resolution = ParseDVD.Resolution(CByte(i + 1))
-            ifos(i).Video_Standard = ParseDVD.Video_Standard(CByte(i + 1))
+            ifos(i).Aspect_Ratio = ParseDVD.Aspect_Ratio(i + 1)
+            ifos(i).Auto_Letterbox = ParseDVD.No_Auto_Letterbox(i + 1)
+            ifos(i).Auto_pan_scan = ParseDVD.No_Auto_pan_scan(i + 1)
+            ifos(i).Coding_Mode = ParseDVD.Coding_Mode(i + 1)
+            ifos(i).Film = ParseDVD.Film(i + 1)
+            ifos(i).LetterBoxed = ParseDVD.LetterBoxed(i + 1)
+            ifos(i).Resolution = ParseDVD.Resolution(i + 1)
+            ifos(i).Video_Standard = ParseDVD.Video_Standard(i + 1)
             ifos(i).AudioTracks = atracks
             ifos(i).Subtitles = subs
         Next i
@@ -1675,13 +1647,11 @@ AbortDoc:
     ''' </summary>
     Private Function AddByte(ByVal b() As Byte, ByVal value As Byte) As Byte()
 
-        Dim v As Byte = value
-
         Dim i As Integer = b.Length
         If i = 1 Then i = 0
 
         ReDim Preserve b(i)
-        b(i) = v
+        b(i) = value
 
         Return b
 
@@ -1761,7 +1731,7 @@ AbortDoc:
         ' return the folder holding the video or key files
         ' or Nothing if none is found
 
-        If CStr(folder & "") = "" Then Return Nothing
+        If folder & "" = "" Then Return Nothing
 
         Dim arrKeys As String() = {"ANY!\DUPLICATE", "SLY!\DUPLICATE", "AACS", "VIDEO_TS"}
 
