@@ -162,7 +162,7 @@ Partial Public Class DVDMod
         Path = GetVideoKeyPath(Path)
         Dim DRV As String
         Dim dvdid As New DVDIDLong
-        Dim indent As Integer
+        Dim fileCount As Integer
 
         Dim Files() As String = Directory.GetFiles(Path)
         ' The order of DVDFiles is written into BuildDVDidLongBytes output, so it must stay the
@@ -175,16 +175,16 @@ Partial Public Class DVDMod
 
 
         Dim fs As System.IO.FileStream
-        indent = 0
+        fileCount = 0
         For Each sPath As String In Files
-            indent += 1
+            fileCount += 1
             Dim dvdf As New DVDFile
 
             dvdf.FileDate = System.IO.File.GetCreationTime(sPath)
             dvdf.FileName = System.IO.Path.GetFileName(sPath)
             Dim objFI As New FileInfo(sPath)
             dvdf.FileSize = CInt(objFI.Length)
-            dvdid.DVDFiles(indent - 1) = dvdf
+            dvdid.DVDFiles(fileCount - 1) = dvdf
         Next
 
         fs = New System.IO.FileStream(Path & "\VIDEO_TS.IFO", FileMode.Open, FileAccess.Read)
@@ -271,7 +271,7 @@ Partial Public Class DVDMod
         Dim sha1obj As New SHA1CryptoServiceProvider()
 
 
-        Dim hh() As Byte
+        Dim hash() As Byte
 
 
         ' GetGD3ID calls this only after GetDVDType found this file in the same folder.
@@ -281,7 +281,7 @@ Partial Public Class DVDMod
 
         Try
 
-            hh = sha1obj.ComputeHash(fs)
+            hash = sha1obj.ComputeHash(fs)
             fs.Close()
             fs = Nothing
 
@@ -292,7 +292,7 @@ Partial Public Class DVDMod
         End Try
 
         ' BitConverter gives "A1-B2-..."; dropping the dashes leaves plain hex.
-        Return BitConverter.ToString(hh).Replace("-", "")
+        Return BitConverter.ToString(hash).Replace("-", "")
 
     End Function
     ''' <summary>
@@ -303,46 +303,46 @@ Partial Public Class DVDMod
     Private Function CreateGD3ID(ByVal dvdidL As DVDIDLong) As String
         'append the VIDEO_TS.IFO and then the VTS_01_0.IFO data and hash the result
 
-        Dim myHash() As Byte = {0}
-        Dim hh() As Byte
+        Dim hashInput() As Byte = {0}
+        Dim hash() As Byte
 
-        ' indent is 1 here, so the {0} seed stays as the first hashed byte instead of being
+        ' offset is 1 here, so the {0} seed stays as the first hashed byte instead of being
         ' overwritten as in the Addbytes helpers. Removing it changes every ID already held by the
         ' service.
-        Dim indent As Integer = myHash.Length
+        Dim offset As Integer = hashInput.Length
 
-        ReDim Preserve myHash(myHash.Length + dvdidL.VIDEO_TSIFO.Length - 1)
+        ReDim Preserve hashInput(hashInput.Length + dvdidL.VIDEO_TSIFO.Length - 1)
 
 
-        Dim indent2 As Integer = 0
+        Dim index As Integer = 0
 
-        For indent2 = 0 To dvdidL.VIDEO_TSIFO.Length - 1
-            myHash(indent + indent2) = dvdidL.VIDEO_TSIFO(indent2)
-
-        Next
-
-        indent = myHash.Length
-
-        indent2 = 0
-
-        ReDim Preserve myHash(myHash.Length + dvdidL.VTS010VOB.Length - 1)
-
-        For indent2 = 0 To dvdidL.VTS010VOB.Length - 1
-            myHash(indent + indent2) = dvdidL.VTS010VOB(indent2)
+        For index = 0 To dvdidL.VIDEO_TSIFO.Length - 1
+            hashInput(offset + index) = dvdidL.VIDEO_TSIFO(index)
 
         Next
 
-        Dim md5obj As New SHA1CryptoServiceProvider()
+        offset = hashInput.Length
+
+        index = 0
+
+        ReDim Preserve hashInput(hashInput.Length + dvdidL.VTS010VOB.Length - 1)
+
+        For index = 0 To dvdidL.VTS010VOB.Length - 1
+            hashInput(offset + index) = dvdidL.VTS010VOB(index)
+
+        Next
+
+        Dim sha1obj As New SHA1CryptoServiceProvider()
 
         Try
-            hh = md5obj.ComputeHash(myHash)
-            myHash = Nothing
+            hash = sha1obj.ComputeHash(hashInput)
+            hashInput = Nothing
         Catch ex As Exception
-            myHash = Nothing
+            hashInput = Nothing
         End Try
 
 
-        Dim DVDID As String = BitConverter.ToString(hh).Replace("-", "")
+        Dim DVDID As String = BitConverter.ToString(hash).Replace("-", "")
 
         Return DVDID
 
@@ -360,37 +360,37 @@ Partial Public Class DVDMod
         'each loop add the filetime(8), filesize(4) and then a zero byte
         'then add the IFO data after looping
 
-        Dim myHash() As Byte = {0}
+        Dim hashInput() As Byte = {0}
         'get the file data for each file in the directory
         For Each f As DVDFile In dvdidL.DVDFiles
 
-            myHash = AddbytesUInt64(myHash, Convert.ToUInt64(f.FileDate.Ticks))
-            myHash = AddbytesUInt32(myHash, Convert.ToUInt32(f.FileSize))
-            myHash = AddByte(myHash, 0)
+            hashInput = AddbytesUInt64(hashInput, Convert.ToUInt64(f.FileDate.Ticks))
+            hashInput = AddbytesUInt32(hashInput, Convert.ToUInt32(f.FileSize))
+            hashInput = AddByte(hashInput, 0)
 
         Next
 
-        Dim indent As Integer = myHash.Length
-        Dim indent2 As Integer = 0
-        ReDim Preserve myHash(myHash.Length + dvdidL.VIDEO_TSIFO.Length - 1)
+        Dim offset As Integer = hashInput.Length
+        Dim index As Integer = 0
+        ReDim Preserve hashInput(hashInput.Length + dvdidL.VIDEO_TSIFO.Length - 1)
 
-        For indent2 = 0 To dvdidL.VIDEO_TSIFO.Length - 1
-            myHash(indent + indent2) = dvdidL.VIDEO_TSIFO(indent2)
+        For index = 0 To dvdidL.VIDEO_TSIFO.Length - 1
+            hashInput(offset + index) = dvdidL.VIDEO_TSIFO(index)
 
         Next
-        indent = myHash.Length
-        indent2 = 0
-        ReDim Preserve myHash(myHash.Length + dvdidL.VTS010VOB.Length - 1)
+        offset = hashInput.Length
+        index = 0
+        ReDim Preserve hashInput(hashInput.Length + dvdidL.VTS010VOB.Length - 1)
 
-        For indent2 = 0 To dvdidL.VTS010VOB.Length - 1
-            myHash(indent + indent2) = dvdidL.VTS010VOB(indent2)
+        For index = 0 To dvdidL.VTS010VOB.Length - 1
+            hashInput(offset + index) = dvdidL.VTS010VOB(index)
 
         Next
 
         Dim md5obj As New System.Security.Cryptography.MD5CryptoServiceProvider()
-        Dim hh() As Byte
-        hh = md5obj.ComputeHash(myHash)
-        Dim DVDID As String = BitConverter.ToString(hh)
+        Dim hash() As Byte
+        hash = md5obj.ComputeHash(hashInput)
+        Dim DVDID As String = BitConverter.ToString(hash)
         DVDID = DVDID.Replace("-", "")
 
         Return DVDID
@@ -546,7 +546,7 @@ AbortSub:
     ''' neither or no key folder. A folder holding both files counts as a DVD because VIDEO_TS.IFO
     ''' is tested first.
     ''' </summary>
-    Private Function GetDVDType(ByVal path As Object) As Integer
+    Private Function GetDVDType(ByVal path As String) As Integer
 
         'WE should get VideoKeyPath so we can access the path to the IFO and not where a file is recording a key (BD.inf for BluRay or DUPLICATE\ file for embedded key DVD) 
 
@@ -577,7 +577,7 @@ AbortSub:
         Dim plist As Process() = System.Diagnostics.Process.GetProcesses()
 
         ' by default set the value False which means NO AnyDVD running so reading IFOs is ok
-        Dim Allowuse As Boolean = False
+        Dim AllowUse As Boolean = False
 
         Dim aProcess As Diagnostics.Process
         For Each aProcess In plist
@@ -633,7 +633,7 @@ AbortSub:
 
                 ' Returns at the first AnyDVDtray process found; the rest of the list is not
                 ' checked.
-                Return Allowuse
+                Return AllowUse
 
 
             End If
@@ -642,7 +642,7 @@ AbortSub:
         Next
 
         ' no anydvd running
-        Return Allowuse
+        Return AllowUse
 
     End Function
 
@@ -1483,7 +1483,7 @@ AbortDoc:
         ' After that come the VIDEO_TS.IFO length UInt32 and its bytes, then the VTS_01_0.IFO
         ' length UInt32 and its bytes. The first UInt16 overwrites the {0} seed. A disc named
         ' "MOVIE" with no files starts 05 00 4D 4F 56 49 45 00 00.
-        Dim u() As Byte
+        Dim nameBytes() As Byte
 
         Dim TempArray() As Byte = {0}
 
@@ -1492,11 +1492,11 @@ AbortDoc:
 
 
         Dim asbytes As New System.Text.ASCIIEncoding
-        u = asbytes.GetBytes(dvdlong.DVDName)
+        nameBytes = asbytes.GetBytes(dvdlong.DVDName)
 
 
         ' Convert.ToUInt16 throws when the name or the file count exceeds 65535.
-        TempArray = AddbytesUInt16(TempArray, Convert.ToUInt16(u.Length))
+        TempArray = AddbytesUInt16(TempArray, Convert.ToUInt16(nameBytes.Length))
         TempArray = AddbytesString(TempArray, dvdlong.DVDName)
 
         'then the number of files
@@ -1507,8 +1507,8 @@ AbortDoc:
             TempArray = AddbytesUInt64(TempArray, Convert.ToUInt64(f.FileDate.Ticks))
             TempArray = AddbytesUInt32(TempArray, Convert.ToUInt32(f.FileSize))
             asbytes = New System.Text.ASCIIEncoding
-            u = asbytes.GetBytes(f.FileName)
-            TempArray = AddbytesUInt16(TempArray, Convert.ToUInt16(u.Length))
+            nameBytes = asbytes.GetBytes(f.FileName)
+            TempArray = AddbytesUInt16(TempArray, Convert.ToUInt16(nameBytes.Length))
             TempArray = AddbytesString(TempArray, f.FileName)
             TempArray = AddByte(TempArray, 0)
 
@@ -1519,16 +1519,16 @@ AbortDoc:
 
         ' The recorded IFO lengths include the trailing zero byte GetDVDIDLong leaves in each
         ' buffer.
-        Dim indent As Integer = TempArray.Length
+        Dim offset As Integer = TempArray.Length
 
 
         'then the VIDEO_TS.IFO file
-        Dim indent2 As Integer = 0
+        Dim index As Integer = 0
 
         ReDim Preserve TempArray(TempArray.Length + dvdlong.VIDEO_TSIFO.Length - 1)
 
-        For indent2 = 0 To dvdlong.VIDEO_TSIFO.Length - 1
-            TempArray(indent + indent2) = dvdlong.VIDEO_TSIFO(indent2)
+        For index = 0 To dvdlong.VIDEO_TSIFO.Length - 1
+            TempArray(offset + index) = dvdlong.VIDEO_TSIFO(index)
 
         Next
 
@@ -1536,14 +1536,14 @@ AbortDoc:
         TempArray = AddbytesUInt32(TempArray, Convert.ToUInt32(dvdlong.VTS010VOB.Length))
 
 
-        indent = TempArray.Length
+        offset = TempArray.Length
         'then the VTS010 data
-        indent2 = 0
+        index = 0
 
         ReDim Preserve TempArray(TempArray.Length + dvdlong.VTS010VOB.Length - 1)
 
-        For indent2 = 0 To dvdlong.VTS010VOB.Length - 1
-            TempArray(indent + indent2) = dvdlong.VTS010VOB(indent2)
+        For index = 0 To dvdlong.VTS010VOB.Length - 1
+            TempArray(offset + index) = dvdlong.VTS010VOB(index)
 
         Next
 
