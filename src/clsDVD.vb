@@ -788,9 +788,7 @@ Public Class clsDVD
     Private Function CalChapterTotalLength(ByVal vIndex As Byte, ByVal pIndex As Byte, ByVal chIndex As Byte) As Double
         Dim TotalNumCells As Integer
         Dim numCells As Integer
-        Dim SectionEndCell As Integer
         TotalNumCells = 0
-        SectionEndCell = 0
         For count As Integer = 0 To chIndex
             If count <> chIndex Then
                 numCells = mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(count).NumberofCells
@@ -919,9 +917,7 @@ Public Class clsDVD
             vIndex -= 1
             Dim TotalNumCells As Integer
             Dim numCells As Integer
-            Dim SectionEndCell As Integer
             TotalNumCells = 0
-            SectionEndCell = 0
             For count As Integer = 0 To chIndex
                 If count <> chIndex Then
                     numCells = mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(count).NumberofCells
@@ -929,7 +925,6 @@ Public Class clsDVD
                 End If
             Next
             Dim frame As Integer
-            Dim framerate As Double
             Dim TotalFrame As Integer
             TotalFrame = 0
             ' Sums the frame fields of this chapter's cells in PChainInformation. The Chapter Cell
@@ -937,7 +932,6 @@ Public Class clsDVD
             For count As Integer = TotalNumCells To (TotalNumCells + mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(chIndex).NumberofCells - 1)
                 ' Must Include the Framerate of each Cell because the different Cells can have a different framerate
                 frame = mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).PChainInformation(count).CellPlayBackTime.frame
-                framerate = mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).PChainInformation(count).CellPlayBackTime.framerate
                 TotalFrame += frame
             Next
             Return TotalFrame
@@ -1125,7 +1119,6 @@ Public Class clsDVD
             Dim TotalNumCells As Integer
             TotalNumCells = 0
             Dim frame As Integer ' this is for reading the frame
-            Dim framerate As Double 'this is for reading the frame
             vIndex -= 1
             For count As Integer = 0 To chIndex
                 If count <> chIndex Then
@@ -1137,7 +1130,6 @@ Public Class clsDVD
                 End If
             Next
             frame = mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).PChainInformation(TotalNumCells).CellPlayBackTime.frame
-            framerate = mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).PChainInformation(TotalNumCells).CellPlayBackTime.framerate
             Return frame
         End Get
         Set(ByVal Value As Integer)
@@ -1167,7 +1159,6 @@ Public Class clsDVD
             Dim numCells As Integer
             Dim TotalNumCells As Integer
             TotalNumCells = 0
-            Dim frame As Integer
             Dim framerate As Double
             vIndex -= 1
             For count As Integer = 0 To chIndex
@@ -1179,7 +1170,6 @@ Public Class clsDVD
                     TotalNumCells += ceIndex
                 End If
             Next
-            frame = mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).PChainInformation(TotalNumCells).CellPlayBackTime.frame
             framerate = mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).PChainInformation(TotalNumCells).CellPlayBackTime.framerate
             Return framerate
         End Get
@@ -1320,7 +1310,6 @@ Public Class clsDVD
         Get
             Dim numCells As Integer
             Dim TotalNumCells As Integer
-            Dim LBA_END As Integer
             TotalNumCells = 0
             vIndex -= 1
             For count As Integer = 0 To chIndex
@@ -1359,10 +1348,8 @@ Public Class clsDVD
 
     Public Property ChapterOffsetStart(ByVal vIndex As Byte, ByVal pIndex As Byte, ByVal cIndex As Byte) As Integer
         Get
-            Dim LBA_Start As Integer
             ' vIndex is passed on still 1-based, because CellOffsetStart subtracts one itself.
-            LBA_Start = CellOffsetStart(vIndex, pIndex, cIndex, 0)
-            Return LBA_Start
+            Return CellOffsetStart(vIndex, pIndex, cIndex, 0)
         End Get
         Set(ByVal Value As Integer)
             ' Adds to the Chapter array.
@@ -1375,12 +1362,9 @@ Public Class clsDVD
     End Property
     Public Property ChapterOffsetEnd(ByVal vIndex As Byte, ByVal pIndex As Byte, ByVal cIndex As Byte) As Integer
         Get
-            Dim LBA_End As Integer
             ' Uses the chapter's last cell. A chapter with 0 cells passes -1 to a Byte parameter,
             ' which throws OverflowException.
-            LBA_End = CellOffsetEnd(vIndex, pIndex, cIndex, (Me.NumberofCellsperChapter(vIndex, pIndex, cIndex) - 1))
-
-            Return LBA_End
+            Return CellOffsetEnd(vIndex, pIndex, cIndex, (Me.NumberofCellsperChapter(vIndex, pIndex, cIndex) - 1))
         End Get
         Set(ByVal Value As Integer)
             ' Adds to the Chapter Array.
@@ -1552,14 +1536,10 @@ Public Class clsDVD
         tmpPChainIndex = tmpPChainIndex + ByteArrayToDecimal(IFO_FileBuffer, ((tmpIFO.SectorPointer_VTS_PGCI * ifo_SECTOR_SIZE) + &HC + (ProgramChainNumber * 8)), 4) '&HDDC
         tmpPChainIndex = tmpPChainIndex + ConverttoMSBReturnInt(IFO_FileBuffer, (tmpCellInfo_Index + 216), 2)
 
-        Dim tmpLBAStart As Integer
-        Dim tmpLBAEnd As Integer
         ' Under the k - 1 rule above, +&H7 and +&H13 are entry bytes 8 and 20. Both are read as
         ' four-byte big-endian sector numbers.
-        tmpLBAStart = ByteArrayToDecimal(IFO_FileBuffer, (tmpCellInfo_Index + &H7), 4)
-        tmpLBAEnd = ByteArrayToDecimal(IFO_FileBuffer, (tmpCellInfo_Index + &H13), 4)
-        priv_PChainInformation.LBAStart = tmpLBAStart
-        priv_PChainInformation.LBAEnd = tmpLBAEnd
+        priv_PChainInformation.LBAStart = ByteArrayToDecimal(IFO_FileBuffer, (tmpCellInfo_Index + &H7), 4)
+        priv_PChainInformation.LBAEnd = ByteArrayToDecimal(IFO_FileBuffer, (tmpCellInfo_Index + &H13), 4)
 
         ' The frame byte is entry byte 7, at tmpCellInfo_Index + 6. Its top two bits are a rate
         ' code and its low six bits are BCD frames. A byte formats to at most 8 binary digits, so
@@ -1631,20 +1611,12 @@ Public Class clsDVD
 
 
         Dim Current_ProgramChain_Index As Integer
-        Dim tmpProgramMapOffset As Integer
 
         ' Each program chain starts at the PGCI sector address plus the offset
         ' found at the Program Chain Number * 8 + 12 in the PGCI table.
         Current_ProgramChain_Index = tmpIFO.SectorPointer_VTS_PGCI * ifo_SECTOR_SIZE
         Current_ProgramChain_Index = Current_ProgramChain_Index + ByteArrayToDecimal(IFO_FileBuffer, ((tmpIFO.SectorPointer_VTS_PGCI * ifo_SECTOR_SIZE) + &HC + (ProgramChainNumber * 8)), 4) '&HDC
 
-
-        Dim MSB_LSB_Decimal As Integer
-        Dim LSB_MSB_Decimal As Integer
-        LSB_MSB_Decimal = ConverttoLSBReturnInt(IFO_FileBuffer, (Current_ProgramChain_Index + 231 - 1), 2)
-        MSB_LSB_Decimal = ConverttoMSBReturnInt(IFO_FileBuffer, (Current_ProgramChain_Index + 231), 2)
-
-        tmpProgramMapOffset = ByteArrayToDecimal(IFO_FileBuffer, Current_ProgramChain_Index + 231, 1)
 
         ' Both branches yield the 16-bit big-endian value at chain bytes 230 and 231, which is the
         ' offset of the program map from the chain start. For example, 00 EC gives 236 and 01 02
