@@ -102,10 +102,10 @@ Public Class clsDVD
     ''' </summary>
     Public Function LanguageName(ByVal LanguageCode As String) As String
         Dim count As Integer = 0
-        Dim stuff As String
-        For Each stuff In LanguageCodes()
+        Dim code As String
+        For Each code In LanguageCodes()
             count += 1
-            If stuff = LanguageCode.ToLower() Then
+            If code = LanguageCode.ToLower() Then
                 Return LanguageLongNames()(count - 1)
             End If
         Next
@@ -1413,78 +1413,78 @@ Public Class clsDVD
         Next
         priv_AudioAtt_VTSM_VTS.LanguageCode = Chr(tmpAudioInfo(2)) & Chr(tmpAudioInfo(3))
         priv_AudioAtt_VTSM_VTS.CodeExtention_Caption = tmpAudioInfo(5)
-        Dim tmp_HighNibbleToBYte As Byte = 0
+        Dim fieldValue As Byte = 0
         ' For example, byte 0 = &HC4 gives coding mode 6, multichannel 0, language type 1 and
         ' application mode 0.
         If (tmpAudioInfo(0) And 32) = 32 Then
-            tmp_HighNibbleToBYte = 1
+            fieldValue = 1
         End If
         If (tmpAudioInfo(0) And 64) = 64 Then
-            tmp_HighNibbleToBYte = tmp_HighNibbleToBYte + 2
+            fieldValue = fieldValue + 2
         End If
         If (tmpAudioInfo(0) And 128) = 128 Then
-            tmp_HighNibbleToBYte = tmp_HighNibbleToBYte + 4
+            fieldValue = fieldValue + 4
         End If
-        priv_AudioAtt_VTSM_VTS.CodingMode = tmp_HighNibbleToBYte
+        priv_AudioAtt_VTSM_VTS.CodingMode = fieldValue
 
 
         ' Stored as 0 or 16, not 0 or 1.
         priv_AudioAtt_VTSM_VTS.MultiChannelExtension = (tmpAudioInfo(0) And 16)
 
 
-        tmp_HighNibbleToBYte = 0
+        fieldValue = 0
         If (tmpAudioInfo(0) And 1) = 1 Then
-            tmp_HighNibbleToBYte = 1
+            fieldValue = 1
         End If
         If (tmpAudioInfo(0) And 2) = 2 Then
-            tmp_HighNibbleToBYte = tmp_HighNibbleToBYte + 2
+            fieldValue = fieldValue + 2
         End If
-        priv_AudioAtt_VTSM_VTS.Application_Mode = tmp_HighNibbleToBYte
-        tmp_HighNibbleToBYte = 0
+        priv_AudioAtt_VTSM_VTS.Application_Mode = fieldValue
+        fieldValue = 0
 
 
         If (tmpAudioInfo(0) And 4) = 4 Then
-            tmp_HighNibbleToBYte = 1
+            fieldValue = 1
         End If
         If (tmpAudioInfo(0) And 8) = 8 Then
-            tmp_HighNibbleToBYte = tmp_HighNibbleToBYte + 2
+            fieldValue = fieldValue + 2
         End If
-        priv_AudioAtt_VTSM_VTS.LanguageType = tmp_HighNibbleToBYte
-        tmp_HighNibbleToBYte = 0
+        priv_AudioAtt_VTSM_VTS.LanguageType = fieldValue
+        fieldValue = 0
 
 
         If (tmpAudioInfo(1) And 1) = 1 Then
-            tmp_HighNibbleToBYte = 1
+            fieldValue = 1
         End If
         If (tmpAudioInfo(1) And 2) = 2 Then
-            tmp_HighNibbleToBYte = tmp_HighNibbleToBYte + 2
+            fieldValue = fieldValue + 2
         End If
         If (tmpAudioInfo(1) And 4) = 4 Then
-            tmp_HighNibbleToBYte = tmp_HighNibbleToBYte + 4
+            fieldValue = fieldValue + 4
         End If
 
         ' The field holds channels minus one, so 5 means 6 channels.
-        priv_AudioAtt_VTSM_VTS.NumberOfChannels = tmp_HighNibbleToBYte + 1
-        tmp_HighNibbleToBYte = 0
+        priv_AudioAtt_VTSM_VTS.NumberOfChannels = fieldValue + 1
+        fieldValue = 0
 
 
         If (tmpAudioInfo(1) And 16) = 16 Then
-            tmp_HighNibbleToBYte = 1
+            fieldValue = 1
         End If
         If (tmpAudioInfo(1) And 32) = 32 Then
-            tmp_HighNibbleToBYte = tmp_HighNibbleToBYte + 2
+            fieldValue = fieldValue + 2
         End If
-        priv_AudioAtt_VTSM_VTS.SampleRate = tmp_HighNibbleToBYte
-        tmp_HighNibbleToBYte = 0
+        priv_AudioAtt_VTSM_VTS.SampleRate = fieldValue
+        fieldValue = 0
 
 
         If (tmpAudioInfo(1) And 64) = 64 Then
-            tmp_HighNibbleToBYte = 1
+            fieldValue = 1
         End If
         If (tmpAudioInfo(1) And 128) = 128 Then
-            tmp_HighNibbleToBYte = tmp_HighNibbleToBYte + 2
+            fieldValue = fieldValue + 2
         End If
-        priv_AudioAtt_VTSM_VTS.Quantization = tmp_HighNibbleToBYte
+        priv_AudioAtt_VTSM_VTS.Quantization = fieldValue
 
 
     End Function
@@ -1544,39 +1544,39 @@ Public Class clsDVD
         ' The frame byte is entry byte 7, at tmpCellInfo_Index + 6. Its top two bits are a rate
         ' code and its low six bits are BCD frames. A byte formats to at most 8 binary digits, so
         ' after padding the length test always passes.
-        Dim cellfrhex As String = Convert.ToString(IFO_FileBuffer(tmpCellInfo_Index + &H6), 2).PadLeft(8, "0"c)
-        Dim cellfr As Double = 0
-        If Len(cellfrhex) = 8 Then
-            cellfrhex = cellfrhex.Substring(0, 2)
+        Dim cellFrameRateBits As String = Convert.ToString(IFO_FileBuffer(tmpCellInfo_Index + &H6), 2).PadLeft(8, "0"c)
+        Dim cellFrameRate As Double = 0
+        If Len(cellFrameRateBits) = 8 Then
+            cellFrameRateBits = cellFrameRateBits.Substring(0, 2)
 
             ' Rate code 1 gives 25. Code 3 and every other code give 29.97002997..., which is
             ' 30000/1001.
-            Select Case Convert.ToInt32(cellfrhex, 2)
+            Select Case Convert.ToInt32(cellFrameRateBits, 2)
                 Case 1
-                    cellfr = 25
+                    cellFrameRate = 25
                 Case 3
-                    cellfr = 29.97002997002997
+                    cellFrameRate = 29.97002997002997
                 Case Else
-                    cellfr = 29.97002997002997
+                    cellFrameRate = 29.97002997002997
             End Select
         End If
 
 
         ' Take the last two hex numbers and convert them to dec. (LSB ^ &HF and MSB ^ &HF0) * 10
-        Dim framehex As Integer
-        Dim bin2 As String
+        Dim frameTens As Integer
+        Dim frameTensBits As String
         ' Masking with &H3F and then &HF0 keeps bits 5 and 4, the tens digit of the frame count.
         ' For example, byte &H64 has rate code 01, so 25 fps, and the masks leave &H20.
-        framehex = IFO_FileBuffer(tmpCellInfo_Index + &H6) And &H3F And &HF0
+        frameTens = IFO_FileBuffer(tmpCellInfo_Index + &H6) And &H3F And &HF0
 
-        bin2 = Convert.ToString(framehex, 2).PadLeft(8, "0"c)
+        frameTensBits = Convert.ToString(frameTens, 2).PadLeft(8, "0"c)
         ' Keeps the first four binary digits, the high nibble. For &H20 that is "0010", which is
         ' 2.
-        bin2 = bin2.Remove(4, Len(bin2) - 4)
+        frameTensBits = frameTensBits.Remove(4, Len(frameTensBits) - 4)
 
         ' Tens times 10 plus the low nibble: for &H64 that is 2 * 10 + 4 = 24 frames.
-        priv_PChainInformation.CellPlayBackTime.frame = Convert.ToInt32(bin2, 2) * 10 + (IFO_FileBuffer(tmpCellInfo_Index + &H6) And &H3F And &HF)
-        priv_PChainInformation.CellPlayBackTime.framerate = cellfr
+        priv_PChainInformation.CellPlayBackTime.frame = Convert.ToInt32(frameTensBits, 2) * 10 + (IFO_FileBuffer(tmpCellInfo_Index + &H6) And &H3F And &HF)
+        priv_PChainInformation.CellPlayBackTime.framerate = cellFrameRate
 
     End Function
 
@@ -1631,9 +1631,9 @@ Public Class clsDVD
         Dim count As Integer
         count = 0
 
-        Dim tmp1 As Integer = 0
+        Dim firstCell As Integer = 0
 
-        Dim tmp2 As Integer = 0
+        Dim nextFirstCell As Integer = 0
 
         ' Reads NumberOfPrograms and NumberOfCells from tmpIFO, so priv_ProgramChainInformation
         ' must already have stored this chain there. ReDim takes an upper bound, so there is one
@@ -1646,16 +1646,16 @@ Public Class clsDVD
         For count = 1 To tmpIFO.ProgramChainInformation(ProgramChainNumber).NumberOfPrograms
             ' The number of cells of a program is the difference between its first cell
             ' and the first cell of the next program.
-            tmp1 = IFO_FileBuffer(Current_ProgramChain_Index + count - 1)
-            tmp2 = IFO_FileBuffer(Current_ProgramChain_Index + count)
+            firstCell = IFO_FileBuffer(Current_ProgramChain_Index + count - 1)
+            nextFirstCell = IFO_FileBuffer(Current_ProgramChain_Index + count)
 
             If count <> tmpIFO.ProgramChainInformation(ProgramChainNumber).NumberOfPrograms Then
 
-                tmpIFO.ProgramChainInformation(ProgramChainNumber).Chapter(count - 1).NumberofCells = tmp2 - tmp1
+                tmpIFO.ProgramChainInformation(ProgramChainNumber).Chapter(count - 1).NumberofCells = nextFirstCell - firstCell
             Else
                 ' The last program runs to the chain's final cell, so its count is NumberOfCells -
                 ' first + 1. For example, 12 - 9 + 1 = 4.
-                tmpIFO.ProgramChainInformation(ProgramChainNumber).Chapter(count - 1).NumberofCells = tmpIFO.ProgramChainInformation(ProgramChainNumber).NumberOfCells - tmp1 + 1
+                tmpIFO.ProgramChainInformation(ProgramChainNumber).Chapter(count - 1).NumberofCells = tmpIFO.ProgramChainInformation(ProgramChainNumber).NumberOfCells - firstCell + 1
             End If
         Next
         Return tmpIFO.ProgramChainInformation(ProgramChainNumber)
@@ -1668,9 +1668,9 @@ Public Class clsDVD
         Dim mIFO_FileBuffer() As Byte
         Dim mIFO_fstream As System.IO.FileStream
         Dim TheByte As Byte
-        Dim NameStringArray As String
-        Dim BitpPosition As Integer
-        Dim TheCharByte As Char
+        Dim RegionBits As String
+        Dim BitPosition As Integer
+        Dim BitChar As Char
         Try
             mIFO_fstream = New IO.FileStream(ipFileName, IO.FileMode.Open, IO.FileAccess.Read)
         Catch ex As Exception
@@ -1684,15 +1684,15 @@ Public Class clsDVD
         ' Byte 35 (&H23) is the region mask, and a zero bit marks a region as allowed. Fields
         ' never set stay False, because the structure starts zeroed.
         TheByte = mIFO_FileBuffer(35)
-        NameStringArray = Convert.ToString(TheByte, 2).PadLeft(8, "0"c)
-        BitpPosition = 8
+        RegionBits = Convert.ToString(TheByte, 2).PadLeft(8, "0"c)
+        BitPosition = 8
 
 
         ' Binary digits are scanned from the most significant bit, so bit 7 sets Region8 and bit 0
         ' sets Region1. For example, &HFE enables only Region1.
-        For Each TheCharByte In NameStringArray.ToCharArray()
-            If TheCharByte = "0" Then
-                Select Case BitpPosition
+        For Each BitChar In RegionBits.ToCharArray()
+            If BitChar = "0" Then
+                Select Case BitPosition
                     Case 1
                         mIFO_VIDEOTS_FrHD.Region1 = True
                     Case 2
@@ -1711,7 +1711,7 @@ Public Class clsDVD
                         mIFO_VIDEOTS_FrHD.Region8 = True
                 End Select
             End If
-            BitpPosition = BitpPosition - 1
+            BitPosition = BitPosition - 1
         Next
 
 
@@ -1731,7 +1731,7 @@ Public Class clsDVD
         ' For Loop variables
         Dim counta As Integer
         Dim count As Integer
-        Dim tmp_VTS_Arrary As IFO_VST_Parse
+        Dim tmpVTS As IFO_VST_Parse
         ' Reading from file the IFO_VTS file.
         Dim mIFO_FileBuffer() As Byte
         Dim mIFO_VideoBuffer() As Byte
@@ -1747,30 +1747,30 @@ Public Class clsDVD
         ReDim mIFO_FileBuffer(mIFO_fstream.Length)
         mIFO_fstream.Read(mIFO_FileBuffer, 0, mIFO_fstream.Length)
         mIFO_fstream.Close()
-        tmp_VTS_Arrary.IFO_FileName = ipFileName
+        tmpVTS.IFO_FileName = ipFileName
 
         ' The first 12 bytes are kept as an ASCII string.
-        tmp_VTS_Arrary.FileType_Header = ConverttoString(mIFO_FileBuffer, 0, 12)
+        tmpVTS.FileType_Header = ConverttoString(mIFO_FileBuffer, 0, 12)
         ' These returns are 4 byte so to fit alot of number for the filesize
-        tmp_VTS_Arrary.LastSectorOfTitle = ConverttoLSBReturnInt(mIFO_FileBuffer, &HC, 4)
-        tmp_VTS_Arrary.LastSectorOfIFO = ConverttoLSBReturnInt(mIFO_FileBuffer, &H1C, 4)
-        tmp_VTS_Arrary.VersionNumber = ConverttoLSBReturnInt(mIFO_FileBuffer, &H20, 2)
-        tmp_VTS_Arrary.VSTCategory = ConverttoLSBReturnInt(mIFO_FileBuffer, &H22, 4)
+        tmpVTS.LastSectorOfTitle = ConverttoLSBReturnInt(mIFO_FileBuffer, &HC, 4)
+        tmpVTS.LastSectorOfIFO = ConverttoLSBReturnInt(mIFO_FileBuffer, &H1C, 4)
+        tmpVTS.VersionNumber = ConverttoLSBReturnInt(mIFO_FileBuffer, &H20, 2)
+        tmpVTS.VSTCategory = ConverttoLSBReturnInt(mIFO_FileBuffer, &H22, 4)
 
-        tmp_VTS_Arrary.EndByteAddress_VTS_MAT = ConverttoLSBReturnInt(mIFO_FileBuffer, &H80, 4)
-        tmp_VTS_Arrary.StartSector_MenuVOB = ConverttoLSBReturnInt(mIFO_FileBuffer, &HC0, 4)
-        tmp_VTS_Arrary.StartSector_TitleVOB = ConverttoLSBReturnInt(mIFO_FileBuffer, &HC4, 4)
-        tmp_VTS_Arrary.SectorPointer_VTS_PTT_SRPT = ConverttoLSBReturnInt(mIFO_FileBuffer, &HC8, 4)
+        tmpVTS.EndByteAddress_VTS_MAT = ConverttoLSBReturnInt(mIFO_FileBuffer, &H80, 4)
+        tmpVTS.StartSector_MenuVOB = ConverttoLSBReturnInt(mIFO_FileBuffer, &HC0, 4)
+        tmpVTS.StartSector_TitleVOB = ConverttoLSBReturnInt(mIFO_FileBuffer, &HC4, 4)
+        tmpVTS.SectorPointer_VTS_PTT_SRPT = ConverttoLSBReturnInt(mIFO_FileBuffer, &HC8, 4)
 
-        tmp_VTS_Arrary.SectorPointer_VTS_PGCI = ConverttoLSBReturnInt(mIFO_FileBuffer, &HCC, 4)
+        tmpVTS.SectorPointer_VTS_PGCI = ConverttoLSBReturnInt(mIFO_FileBuffer, &HCC, 4)
 
 
-        tmp_VTS_Arrary.SectorPointer_VTSM_PGCI_UT = ConverttoLSBReturnInt(mIFO_FileBuffer, &HD0, 4)
-        tmp_VTS_Arrary.SectorPointer_VTS_TMAPTI = ConverttoLSBReturnInt(mIFO_FileBuffer, &HD4, 4)
-        tmp_VTS_Arrary.SectorPointer_VSTM_C_ADT = ConverttoLSBReturnInt(mIFO_FileBuffer, &HD8, 4)
-        tmp_VTS_Arrary.SectorPointer_VSTM_VOBU_ADMAP = ConverttoLSBReturnInt(mIFO_FileBuffer, &HDC, 4)
-        tmp_VTS_Arrary.SectorPointer_VST_C_ADT = ConverttoLSBReturnInt(mIFO_FileBuffer, &HE0, 4)
-        tmp_VTS_Arrary.SectorPointer_VTS_VOBU_ADMAP = ConverttoLSBReturnInt(mIFO_FileBuffer, &HE4, 4)
+        tmpVTS.SectorPointer_VTSM_PGCI_UT = ConverttoLSBReturnInt(mIFO_FileBuffer, &HD0, 4)
+        tmpVTS.SectorPointer_VTS_TMAPTI = ConverttoLSBReturnInt(mIFO_FileBuffer, &HD4, 4)
+        tmpVTS.SectorPointer_VSTM_C_ADT = ConverttoLSBReturnInt(mIFO_FileBuffer, &HD8, 4)
+        tmpVTS.SectorPointer_VSTM_VOBU_ADMAP = ConverttoLSBReturnInt(mIFO_FileBuffer, &HDC, 4)
+        tmpVTS.SectorPointer_VST_C_ADT = ConverttoLSBReturnInt(mIFO_FileBuffer, &HE0, 4)
+        tmpVTS.SectorPointer_VTS_VOBU_ADMAP = ConverttoLSBReturnInt(mIFO_FileBuffer, &HE4, 4)
 
 
         ReDim mIFO_VideoBuffer(1)
@@ -1779,25 +1779,25 @@ Public Class clsDVD
         Next
 
         ' The menu video attributes are bytes &H100 and &H101.
-        tmp_VTS_Arrary.VideoAtt_VSTM_VOBS = priv_VideoAtt_VTS_VOBS(mIFO_VideoBuffer)
-        tmp_VTS_Arrary.NumOfAudioStreamsIn_VTSM_VOBS = ConverttoLSBReturnInt(mIFO_FileBuffer, &H102, 2)
-        ReDim tmp_VTS_Arrary.AudioAtt_VTSM_VOBS(tmp_VTS_Arrary.NumOfAudioStreamsIn_VTSM_VOBS - 1)
-        For counta = 0 To (tmp_VTS_Arrary.NumOfAudioStreamsIn_VTSM_VOBS - 1)
+        tmpVTS.VideoAtt_VSTM_VOBS = priv_VideoAtt_VTS_VOBS(mIFO_VideoBuffer)
+        tmpVTS.NumOfAudioStreamsIn_VTSM_VOBS = ConverttoLSBReturnInt(mIFO_FileBuffer, &H102, 2)
+        ReDim tmpVTS.AudioAtt_VTSM_VOBS(tmpVTS.NumOfAudioStreamsIn_VTSM_VOBS - 1)
+        For counta = 0 To (tmpVTS.NumOfAudioStreamsIn_VTSM_VOBS - 1)
             ReDim mIFO_AudioBuffer(7)
             For count = 0 To 7
                 mIFO_AudioBuffer(count) = mIFO_FileBuffer(&H104 + (counta * 8) + count)
             Next
-            tmp_VTS_Arrary.AudioAtt_VTSM_VOBS(counta) = priv_AudioAtt_VTSM_VTS(mIFO_AudioBuffer)
+            tmpVTS.AudioAtt_VTSM_VOBS(counta) = priv_AudioAtt_VTSM_VTS(mIFO_AudioBuffer)
         Next
 
         ' Sub Picture Attributes for Menu VOB
-        tmp_VTS_Arrary.NumSubPictureStreams_VTSM_VOBS = ConverttoLSBReturnInt(mIFO_FileBuffer, &H154, 2)
+        tmpVTS.NumSubPictureStreams_VTSM_VOBS = ConverttoLSBReturnInt(mIFO_FileBuffer, &H154, 2)
         ReDim mIFO_SubPictureBuffer(5)
         For count = 0 To 5
             mIFO_SubPictureBuffer(count) = mIFO_FileBuffer(&H156 + count)
         Next
 
-        tmp_VTS_Arrary.SubPictureAtt_VTSM_VOBS = priv_SubPictureAtt_VTSM_VTS(mIFO_SubPictureBuffer)
+        tmpVTS.SubPictureAtt_VTSM_VOBS = priv_SubPictureAtt_VTSM_VTS(mIFO_SubPictureBuffer)
 
         ' The second set of data starts are the VTS_VOBs
         ' Attributed to Video_Attributes for VTS_VOBs at address &H200
@@ -1806,63 +1806,63 @@ Public Class clsDVD
             mIFO_VideoBuffer(count) = mIFO_FileBuffer(&H200 + count)
         Next
 
-        tmp_VTS_Arrary.VideoAtt_VTS_VOBS = priv_VideoAtt_VTS_VOBS(mIFO_VideoBuffer)
+        tmpVTS.VideoAtt_VTS_VOBS = priv_VideoAtt_VTS_VOBS(mIFO_VideoBuffer)
         ' The title-set audio stream count is a single byte at &H203.
-        tmp_VTS_Arrary.NumAudioStreams_VTS_VOBS = mIFO_FileBuffer(&H203)
+        tmpVTS.NumAudioStreams_VTS_VOBS = mIFO_FileBuffer(&H203)
 
         ' Zero streams give ReDim(-1), an empty array, and the loop is skipped.
-        ReDim tmp_VTS_Arrary.AudioAtt_VTS_VOBS(tmp_VTS_Arrary.NumAudioStreams_VTS_VOBS - 1)
-        For counta = 0 To (tmp_VTS_Arrary.NumAudioStreams_VTS_VOBS - 1)
+        ReDim tmpVTS.AudioAtt_VTS_VOBS(tmpVTS.NumAudioStreams_VTS_VOBS - 1)
+        For counta = 0 To (tmpVTS.NumAudioStreams_VTS_VOBS - 1)
             ReDim mIFO_AudioBuffer(7)
             For count = 0 To 7
                 ' Audio attributes are 8 bytes per stream from &H204. For example, stream 3 starts
                 ' at &H21C.
                 mIFO_AudioBuffer(count) = mIFO_FileBuffer(&H204 + (counta * 8) + count)
             Next
-            tmp_VTS_Arrary.AudioAtt_VTS_VOBS(counta) = priv_AudioAtt_VTSM_VTS(mIFO_AudioBuffer)
+            tmpVTS.AudioAtt_VTS_VOBS(counta) = priv_AudioAtt_VTSM_VTS(mIFO_AudioBuffer)
         Next
 
         ' The first Byte gives you the number of SubPicture Tracks.
-        tmp_VTS_Arrary.NumSubPictureStreams_VTS_VOBS = mIFO_FileBuffer(&H255)
+        tmpVTS.NumSubPictureStreams_VTS_VOBS = mIFO_FileBuffer(&H255)
 
         ' Zero subpicture streams give an empty array, and the loop is skipped.
-        ReDim tmp_VTS_Arrary.SubPictureAtt_VTS_VOBS(tmp_VTS_Arrary.NumSubPictureStreams_VTS_VOBS - 1)
-        For counta = 0 To (tmp_VTS_Arrary.NumSubPictureStreams_VTS_VOBS - 1)
+        ReDim tmpVTS.SubPictureAtt_VTS_VOBS(tmpVTS.NumSubPictureStreams_VTS_VOBS - 1)
+        For counta = 0 To (tmpVTS.NumSubPictureStreams_VTS_VOBS - 1)
             ReDim mIFO_SubPictureBuffer(5)
             For count = 0 To 5
                 ' Subpicture attributes are 6 bytes per stream from &H256. For example, stream 2
                 ' starts at &H262.
                 mIFO_SubPictureBuffer(count) = mIFO_FileBuffer(&H255 + (counta * 6) + count + 1) ' 1 to shift one byte that says the Picture Language Code higher
             Next
-            tmp_VTS_Arrary.SubPictureAtt_VTS_VOBS(counta) = priv_SubPictureAtt_VTSM_VTS(mIFO_SubPictureBuffer)
+            tmpVTS.SubPictureAtt_VTS_VOBS(counta) = priv_SubPictureAtt_VTSM_VTS(mIFO_SubPictureBuffer)
         Next
 
         ' The chain count is the first two bytes of the PGCI table, read big-endian. A count of 0
         ' gives ReDim(-1), an empty array, and the loop does not run.
-        tmp_VTS_Arrary.NumberOfProgramChains = ConverttoLSBReturnInt(mIFO_FileBuffer, tmp_VTS_Arrary.SectorPointer_VTS_PGCI * ifo_SECTOR_SIZE, 2)
-        ReDim tmp_VTS_Arrary.ProgramChainInformation(tmp_VTS_Arrary.NumberOfProgramChains - 1)
+        tmpVTS.NumberOfProgramChains = ConverttoLSBReturnInt(mIFO_FileBuffer, tmpVTS.SectorPointer_VTS_PGCI * ifo_SECTOR_SIZE, 2)
+        ReDim tmpVTS.ProgramChainInformation(tmpVTS.NumberOfProgramChains - 1)
 
-        For counta = 0 To tmp_VTS_Arrary.NumberOfProgramChains - 1
+        For counta = 0 To tmpVTS.NumberOfProgramChains - 1
 
 
             ' Must run before priv_ProgramChainInfoCellCount, which reads NumberOfPrograms and
-            ' NumberOfCells for this chain from tmp_VTS_Arrary.
-            tmp_VTS_Arrary.ProgramChainInformation(counta) = priv_ProgramChainInformation(counta, mIFO_FileBuffer, tmp_VTS_Arrary)
+            ' NumberOfCells for this chain from tmpVTS.
+            tmpVTS.ProgramChainInformation(counta) = priv_ProgramChainInformation(counta, mIFO_FileBuffer, tmpVTS)
 
-            tmp_VTS_Arrary.ProgramChainInformation(counta) = priv_ProgramChainInfoCellCount(counta, mIFO_FileBuffer, tmp_VTS_Arrary)
+            tmpVTS.ProgramChainInformation(counta) = priv_ProgramChainInfoCellCount(counta, mIFO_FileBuffer, tmpVTS)
             ' The upper bound is NumberOfCells, so cells fill entries 0 to n-1 and one entry stays
             ' spare. The chapter properties index into this flat list.
-            ReDim tmp_VTS_Arrary.ProgramChainInformation(counta).PChainInformation(tmp_VTS_Arrary.ProgramChainInformation(counta).NumberOfCells)
+            ReDim tmpVTS.ProgramChainInformation(counta).PChainInformation(tmpVTS.ProgramChainInformation(counta).NumberOfCells)
             ' Count Start at Index not 0 by the Byte count and end 1 from the index.
-            For count = 1 To tmp_VTS_Arrary.ProgramChainInformation(counta).NumberOfCells
+            For count = 1 To tmpVTS.ProgramChainInformation(counta).NumberOfCells
                 ' Cell numbers are passed 1-based to priv_PChainInformation and stored 0-based.
-                tmp_VTS_Arrary.ProgramChainInformation(counta).PChainInformation(count - 1) = priv_PChainInformation(counta, count, mIFO_FileBuffer, tmp_VTS_Arrary)
+                tmpVTS.ProgramChainInformation(counta).PChainInformation(count - 1) = priv_PChainInformation(counta, count, mIFO_FileBuffer, tmpVTS)
             Next
         Next
 
         mIFO_fstream.Close()
         mIFO_fstream = Nothing
-        Return tmp_VTS_Arrary
+        Return tmpVTS
 
     End Function
 
@@ -1872,78 +1872,74 @@ Public Class clsDVD
     ''' aspect 3, standard 0 and coding mode 1.
     ''' </summary>
     Private Function priv_VideoAtt_VTS_VOBS(ByVal b() As Byte) As VideoAtt_VTS_VOBS_Type
-        Dim tmp_HighNibbleToBYte As Integer
-        Dim tmp_HighNibbleToBYte1 As Integer
-        Dim tmp_HighNibbleToBYte2 As Integer
-        tmp_HighNibbleToBYte1 = b(0)
-        tmp_HighNibbleToBYte2 = b(1)
+        Dim fieldValue As Integer
 
         ''''''Video Attributes
-        priv_VideoAtt_VTS_VOBS.No_Auto_Letterbox = (tmp_HighNibbleToBYte1 And 1)
-        priv_VideoAtt_VTS_VOBS.No_Auto_pan_scan = (tmp_HighNibbleToBYte1 And 2)
-        tmp_HighNibbleToBYte = 0
+        priv_VideoAtt_VTS_VOBS.No_Auto_Letterbox = (b(0) And 1)
+        priv_VideoAtt_VTS_VOBS.No_Auto_pan_scan = (b(0) And 2)
+        fieldValue = 0
 
-        If (tmp_HighNibbleToBYte1 And 4) = 4 Then
-            tmp_HighNibbleToBYte = 1
+        If (b(0) And 4) = 4 Then
+            fieldValue = 1
         End If
-        If (tmp_HighNibbleToBYte1 And 8) = 8 Then
-            tmp_HighNibbleToBYte = tmp_HighNibbleToBYte + 2
-        End If
-
-
-        priv_VideoAtt_VTS_VOBS.Aspect_Ratio = tmp_HighNibbleToBYte
-        tmp_HighNibbleToBYte = 0
-
-        If (tmp_HighNibbleToBYte1 And 16) = 16 Then
-            tmp_HighNibbleToBYte = 1
-        End If
-        If (tmp_HighNibbleToBYte1 And 32) = 32 Then
-            tmp_HighNibbleToBYte = tmp_HighNibbleToBYte + 2
+        If (b(0) And 8) = 8 Then
+            fieldValue = fieldValue + 2
         End If
 
 
-        priv_VideoAtt_VTS_VOBS.Video_Standard = tmp_HighNibbleToBYte
-        tmp_HighNibbleToBYte = 0
+        priv_VideoAtt_VTS_VOBS.Aspect_Ratio = fieldValue
+        fieldValue = 0
 
-        If (tmp_HighNibbleToBYte1 And 64) = 64 Then
-            tmp_HighNibbleToBYte = 1
+        If (b(0) And 16) = 16 Then
+            fieldValue = 1
         End If
-        If (tmp_HighNibbleToBYte1 And 128) = 128 Then
-            tmp_HighNibbleToBYte = tmp_HighNibbleToBYte + 2
+        If (b(0) And 32) = 32 Then
+            fieldValue = fieldValue + 2
         End If
 
 
-        priv_VideoAtt_VTS_VOBS.Coding_Mode = tmp_HighNibbleToBYte
+        priv_VideoAtt_VTS_VOBS.Video_Standard = fieldValue
+        fieldValue = 0
+
+        If (b(0) And 64) = 64 Then
+            fieldValue = 1
+        End If
+        If (b(0) And 128) = 128 Then
+            fieldValue = fieldValue + 2
+        End If
+
+
+        priv_VideoAtt_VTS_VOBS.Coding_Mode = fieldValue
         ' Byte 1 holds Film in bit 0, LetterBoxed in bit 1, resolution in bits 3-2, bit 4 in
         ' bitrate and bits 7-5 in foo. The Booleans are True for any nonzero mask result.
-        priv_VideoAtt_VTS_VOBS.Film = (tmp_HighNibbleToBYte2 And 1)
+        priv_VideoAtt_VTS_VOBS.Film = (b(1) And 1)
 
-        priv_VideoAtt_VTS_VOBS.LetterBoxed = (tmp_HighNibbleToBYte2 And 2)
+        priv_VideoAtt_VTS_VOBS.LetterBoxed = (b(1) And 2)
 
         ' Stored as 0 or 16, not 0 or 1.
-        priv_VideoAtt_VTS_VOBS.bitrate = tmp_HighNibbleToBYte2 And 16
-        tmp_HighNibbleToBYte = 0
+        priv_VideoAtt_VTS_VOBS.bitrate = b(1) And 16
+        fieldValue = 0
 
-        If (tmp_HighNibbleToBYte2 And 4) = 4 Then
-            tmp_HighNibbleToBYte = 1
+        If (b(1) And 4) = 4 Then
+            fieldValue = 1
         End If
-        If (tmp_HighNibbleToBYte2 And 8) = 8 Then
-            tmp_HighNibbleToBYte = tmp_HighNibbleToBYte + 2
+        If (b(1) And 8) = 8 Then
+            fieldValue = fieldValue + 2
         End If
 
 
-        priv_VideoAtt_VTS_VOBS.Resolution = tmp_HighNibbleToBYte
-        tmp_HighNibbleToBYte = 0 ' reset no leaky data
-        If (tmp_HighNibbleToBYte2 And 32) = 32 Then
-            tmp_HighNibbleToBYte = 1
+        priv_VideoAtt_VTS_VOBS.Resolution = fieldValue
+        fieldValue = 0 ' reset no leaky data
+        If (b(1) And 32) = 32 Then
+            fieldValue = 1
         End If
-        If (tmp_HighNibbleToBYte2 And 64) = 64 Then
-            tmp_HighNibbleToBYte = tmp_HighNibbleToBYte + 2
+        If (b(1) And 64) = 64 Then
+            fieldValue = fieldValue + 2
         End If
-        If (tmp_HighNibbleToBYte2 And 128) = 128 Then
-            tmp_HighNibbleToBYte = tmp_HighNibbleToBYte + 4
+        If (b(1) And 128) = 128 Then
+            fieldValue = fieldValue + 4
         End If
-        priv_VideoAtt_VTS_VOBS.foo = tmp_HighNibbleToBYte
+        priv_VideoAtt_VTS_VOBS.foo = fieldValue
 
     End Function
 
