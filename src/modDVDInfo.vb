@@ -14,7 +14,7 @@ Module modDVDInfo
         Dim CoverName As String          ' Name of cover image file
         Dim CoverUrl As String           ' source URL
         Dim BarCode As String            ' Barcode of DVD box
-        Dim Year_Renamed As Short                    ' year of production
+        Dim Year As Short                            ' year of production
         Dim Length As Short                          ' length of movie (minutes)
         Dim Side As Short                            ' DVD side
         Dim Rating As String             ' MPAA/MovieCODE rating
@@ -80,7 +80,7 @@ Module modDVDInfo
         Dim ProperName As String         ' hold ProperName
         Dim FirstName As String          ' first name
         Dim LastName As String           ' last name
-        Dim Alias_Renamed As String              ' alias
+        Dim [Alias] As String                    ' alias
         Dim Role As String               ' role
 
     End Structure

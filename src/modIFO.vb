@@ -29,7 +29,7 @@ Module modIFO
     Public Structure LIB_PGCIINFO
         Public lsn, offset As Integer
         Public vobs_lsn As Integer
-        Public next_Renamed, prev, go_up, xthis As Short
+        Public [next], prev, go_up, xthis As Short
         Public program_count As Byte
         Public cell_count As Byte
         Public pre_cmd_count As Byte
@@ -621,7 +621,7 @@ Module modIFO
                     n = Pgci.lsn * DVD_SECTOR_SIZE + Pgci.offset + PGC_PB_TM + 1
                     FileGet(m_VtsFile, Pgci.playback_time, n)
                     ' The next and previous PGC numbers keep only 15 bits. go_up is kept whole.
-                    Pgci.next_Renamed = VTS_Read16(Pgci.lsn, Pgci.offset + PGC_NV_CTL + 0) And MAXINT_2
+                    Pgci.next = VTS_Read16(Pgci.lsn, Pgci.offset + PGC_NV_CTL + 0) And MAXINT_2
                     Pgci.prev = VTS_Read16(Pgci.lsn, Pgci.offset + PGC_NV_CTL + 2) And MAXINT_2
                     Pgci.go_up = VTS_Read16(Pgci.lsn, Pgci.offset + PGC_NV_CTL + 4)
                     Pgci.playback_mode = VTS_Read8(Pgci.lsn, Pgci.offset + PGC_NV_CTL + 6)
