@@ -376,7 +376,7 @@ Module modIFO
         m_TitleCount = ttncnt And &HFF
         ' The end address is inclusive and counts from the table start. Adding 1 and subtracting
         ' the 8-byte header leaves the byte length of the offset table plus the PTT entries.
-        n = VTS_Read32(m_ptt_srpt_rlbn, VTS_PTT_SRPT_EA) + 1 - 8
+        n = VTS_Read32(m_ptt_srpt_rlbn, VTS_PTT_SRPT_EA) + 1 - TTU_SRPS
         TableLen = m_TitleCount * Len(TableLen)
         ' Example: 2 titles with an end address of 55 gives 48 - 8 = 40 bytes of PTT entries. At 4
         ' bytes each, that makes 10 entries.
@@ -389,7 +389,7 @@ Module modIFO
                 ' This converts each title's byte offset, measured from the table start, into an
                 ' index into m_PTTSrch. For example, with 2 titles an offset of 28 becomes (28 -
                 ' 16) / 4 = 3.
-                m_TTUindex(j) = (m_TTUindex(j) - (TableLen + 8)) / Len(p)
+                m_TTUindex(j) = (m_TTUindex(j) - (TableLen + TTU_SRPS)) / Len(p)
             Next
             If m_ptt_srp_count > 0 And m_ptt_srp_count <= MAX_PTTN Then
                 'Build the PTT Search Indexes
@@ -424,7 +424,7 @@ Module modIFO
     End Sub
     Public Function Load_CPBIT() As Boolean
 
-        Dim n, x As Integer, i As Byte, BlockMode As Byte
+        Dim n, x As Integer, i As Byte
         Dim j As Short
         Dim p As C_PBI
         x = Pgci.offset + C_PBIT_SA
@@ -439,11 +439,6 @@ Module modIFO
                 FileGet(m_VtsFile, Pgci.cell(i), n)
                 'No point in munging 256 byte words
                 If i Then
-                    ' The 0-based i is passed as a 1-based cell number, so this reads the block
-                    ' mode of the previous cell.
-                    BlockMode = LIB_PGCI_GetCellBlockMode(i)
-                    If BlockMode = FIRST_IN_BLOCK Or BlockMode = IN_BLOCK Then
-                    End If
                     ' celltime holds each cell's starting frame, counted from the start of the
                     ' PGC. With cell lengths of 100 and 250 frames, the values are 0, 100 and 350.
                     Pgci.celltime(i) = Pgci.celltime(i - 1) + (LIB_GetTotalFrames(Pgci.cell(i - 1).c_pbtm))
@@ -660,17 +655,7 @@ Module modIFO
 
                         menu_id = menu_id And &H7F '1, 2/3, 4, 8, 16, 32
 
-                        Dim block_type As Byte = .block_type
-                        Dim PgcBlockMode As Byte = block_type
-
-                        PgcBlockMode = PgcBlockMode And &H30
-                        block_type = block_type And &HC0 '= 0 not part of group, 1 first pgc of group,  2 part of group(not 1 or last pgc) 3 last pgc in group
-
-                        With s
-                            Dim PgcPTLId As Short = MUNGE16(.vts_pgc_cat.parental_id)
-
-                            pgci_sa = MUNGE32(.vts_pgci_sa)
-                        End With
+                        pgci_sa = MUNGE32(s.vts_pgci_sa)
 
                         ' pgcn is ByRef, so the caller receives the 1-based number of the last PGC
                         ' examined.
