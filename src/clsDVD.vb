@@ -1664,7 +1664,6 @@ Public Class clsDVD
     ' Reading VIDEO_TS.IFO
     Private Function ParseVIDEO_TS(ByVal ipFileName As String) As IFO_VIDEOTS_Parse
         Dim mIFO_VIDEOTS_FrHD As IFO_VIDEOTS_Parse
-        Dim tmpFileSize As Long
         Dim mIFO_FileBuffer() As Byte
         Dim mIFO_fstream As System.IO.FileStream
         Dim TheByte As Byte
