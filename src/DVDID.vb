@@ -37,13 +37,4 @@ Namespace DVDID
         End Class
     End Class
 
-    ''' <summary>
-    ''' Holds the file collection GetDVDIDLong creates; the long ID it sends is gd3DVD.DVDIDLong.
-    ''' </summary>
-    Public Class DVDIDLong
-        Public Class DVDFileCollection
-            Inherits List(Of gd3DVD.DVDFile)
-        End Class
-    End Class
-
 End Namespace
