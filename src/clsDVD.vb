@@ -814,7 +814,7 @@ Public Class clsDVD
                 frame = mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(chIndex).Cell(count).CellPlayBackTime.frame
                 framerate = mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).Chapter(chIndex).Cell(count).CellPlayBackTime.framerate
                 ' A cell of 0:01:30 with frame 12 at 25 fps adds 90 + 12 / 25 = 90.48 seconds.
-                TotalTime += Convert.ToInt32(hours * 60 * 60 + minutes * 60) + seconds + (frame / framerate)
+                TotalTime += hours * 60 * 60 + minutes * 60 + seconds + (frame / framerate)
 
                 ' This write cell information to the misplace program chain in IFO_VTS_Array()
                 mIFO_VTS_Array(vIndex).ProgramChainInformation(pIndex).PChainInformation(TotalNumCells + count).CellPlayBackTime.hours = hours
@@ -1523,7 +1523,7 @@ Public Class clsDVD
 
         ' The result goes into a Boolean, so any nonzero value from bit 2 of the entry's first
         ' byte becomes True.
-        priv_PChainInformation.Interleaved = (CInt(IFO_FileBuffer(tmpCellInfo_Index - 1) And &H4))
+        priv_PChainInformation.Interleaved = (IFO_FileBuffer(tmpCellInfo_Index - 1) And &H4)
 
         ' The time bytes are binary coded decimal, and Hex prints their digits directly: &H12
         ' gives "12", which becomes 12. A nibble from A to F gives letters, and the conversion

@@ -492,7 +492,6 @@ Module modIFO
     Public Function LIB_GetTitleInfo(ByRef ttn As Byte, ByRef ttinf As TT_SRP) As Boolean
         If m_Initialized Then
             If LIB_Check_TTN(ttn) Then
-                ttinf = New TT_SRP
                 ' Title numbers are 1-based, while m_TTSearch is 0-based.
                 ttinf = m_TTSearch(ttn - 1)
                 LIB_GetTitleInfo = True
