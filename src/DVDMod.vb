@@ -88,10 +88,10 @@ Partial Public Class DVDMod
         Dim bytes() As Byte = ms.ToArray()
         Dim ascii As New System.Text.ASCIIEncoding()
 
-        Dim strDVDID As String = ascii.GetString(bytes)
+        Dim strXML As String = ascii.GetString(bytes)
 
         ' return the string
-        Return strDVDID
+        Return strXML
 
     End Function
 #End Region
@@ -143,10 +143,10 @@ Partial Public Class DVDMod
         Dim bytes() As Byte = ms.ToArray()
         Dim ascii As New System.Text.ASCIIEncoding()
 
-        Dim strDVDID As String = ascii.GetString(bytes)
+        Dim strXML As String = ascii.GetString(bytes)
 
         ' return the string
-        Return strDVDID
+        Return strXML
     End Function
 
 #End Region
